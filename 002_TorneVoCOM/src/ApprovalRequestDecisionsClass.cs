@@ -1,0 +1,65 @@
+#pragma warning disable 1591
+
+namespace TorneVoCOM
+{
+	/// <summary>
+	/// Collection wrapper; Item is the default member and IEnumerable exposes the COM enumerator to
+	/// foreach.
+	/// </summary>
+	[global::System.Runtime.InteropServices.ComImportAttribute()]
+	[global::System.Reflection.DefaultMemberAttribute("Item")]
+	[global::System.Runtime.InteropServices.GuidAttribute("75456D78-4FF2-4EA1-9B08-72A9DB488B73")]
+	[global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
+	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(2)))]
+	public class ApprovalRequestDecisionsClass : IApprovalRequestDecisions, ApprovalRequestDecisions, global::System.Collections.IEnumerable
+	{
+		
+		/// <summary>
+		/// DispId -4 is the COM new-enum slot; the custom marshaler adapts IEnumVARIANT to
+		/// IEnumerator, and TypeLibFunc 1 marks the member as hidden.
+		/// </summary>
+		[global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+		[global::System.Runtime.InteropServices.TypeLibFuncAttribute(((short)(1)))]
+		[global::System.Runtime.InteropServices.DispIdAttribute(-4)]
+		[return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, " +
+			"CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50" +
+			"a3a")]
+		public virtual extern global::System.Collections.IEnumerator GetEnumerator();
+		
+		/// <summary>
+		/// DispId 0 is the default member; the index goes over as a VARIANT, so its valid types are
+		/// set by the COM side.
+		/// </summary>
+		[global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+		[global::System.Runtime.InteropServices.DispIdAttribute(0)]
+		[return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.Interface)]
+		public virtual extern ApprovalRequestDecision Item([global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.Struct)] object vtIndex);
+		
+		/// <summary>
+		/// Returns the newly appended decision so its fields can be set afterwards.
+		/// </summary>
+		[global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+		[global::System.Runtime.InteropServices.DispIdAttribute(2)]
+		[return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.Interface)]
+		public virtual extern ApprovalRequestDecision Add();
+		
+		/// <summary>
+		/// This collection has no Remove and no XML import, only export and the schema.
+		/// </summary>
+		[global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+		[global::System.Runtime.InteropServices.DispIdAttribute(3)]
+		public virtual extern void ToXMLFile([global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.BStr)] string bstrFileName);
+		
+		[global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+		[global::System.Runtime.InteropServices.DispIdAttribute(4)]
+		[return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.BStr)]
+		public virtual extern string ToXMLString();
+		
+		[global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+		[global::System.Runtime.InteropServices.DispIdAttribute(5)]
+		[return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.BStr)]
+		public virtual extern string GetXMLSchema();
+	}
+}
+
+#pragma warning restore 1591
