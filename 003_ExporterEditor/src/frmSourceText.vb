@@ -15,9 +15,9 @@ Public Class frmSourceText
 
         ' If no option is checked, strDelimIn keeps its earlier value.
         If RadioComma.Checked Then
-            strDelimIn = ","
+            strDelimIn = "44"
         ElseIf RadioSemiColon.Checked Then
-            strDelimIn = ";"
+            strDelimIn = "59"
         ElseIf RadioTab.Checked Then
             strDelimIn = "9"
         ElseIf RadioOther.Checked Then
