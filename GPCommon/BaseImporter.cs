@@ -1,0 +1,7 @@
+// GPCommon: the base class of the importer plugins.
+namespace GPCommon
+{
+    public class BaseImporter
+    {
+    }
+}
