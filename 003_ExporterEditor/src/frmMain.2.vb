@@ -294,7 +294,7 @@ Partial Public Class frmMain
                 LoadFile(sXMLSplit, dsSplit, sData)
                 LoadDataGrig(dgSplit, dsSplit)
             Case Is = "tabSQLParameters"
-                sData = "<?xml version='1.0' encoding='utf-8' ?><" & sXMLSplit & "><" & cmboSettings.SelectedItem.ToString & "><parameter></parameter><value></value></" & cmboSettings.SelectedItem.ToString & "></" & sXMLSplit & ">"
+                sData = "<?xml version='1.0' encoding='utf-8' ?><" & sXMLSqlParams & "><" & cmboSettings.SelectedItem.ToString & "><parameter></parameter><value></value></" & cmboSettings.SelectedItem.ToString & "></" & sXMLSqlParams & ">"
                 LoadFile(sXMLSqlParams, dsSqlParams, sData)
                 LoadDataGrig(dgSqlParams, dsSqlParams)
         End Select

@@ -271,12 +271,12 @@ NextCol:
                     If dlgResponse = MsgBoxResult.Yes Then End
                 End If
             End While
-            ' cmboTypes uses the same index order as cmboDbType: 0 for SQL and 1 for ODBC.
+            ' cmboDbType's index 0 is SQL Server and index 1 is ODBC.
             Select Case modMain.srcType
                 Case modMain.SourceType.SQL
-                    cmboTypes.SelectedIndex = 0
+                    cmboDbType.SelectedIndex = 0
                 Case modMain.SourceType.ODBC
-                    cmboTypes.SelectedIndex = 1
+                    cmboDbType.SelectedIndex = 1
 
             End Select
 
@@ -310,7 +310,7 @@ NextCol:
     End Sub
 
 
-    Private Sub btnAddSettings_Click(sender As Object, e As EventArgs)
+    Private Sub btnAddSettings_Click(sender As Object, e As EventArgs) Handles btnAddSettings.Click
         CreateNewSettingfile(False)
 
     End Sub
@@ -393,6 +393,7 @@ NextCol:
                     UpdateMainSettings("sql", "", True)
                     UpdateMainSettings("odbc", "", True)
                 Case SourceType.SQL
+                    UpdateMainSettings("datatype", modMain.strObjectType, True)
                     UpdateMainSettings("sql", "1", True)
                     UpdateMainSettings("odbc", "", True)
                     Dim sT As String = GetSettings("odbc")
@@ -400,6 +401,7 @@ NextCol:
 
 
                 Case SourceType.ODBC
+                    UpdateMainSettings("datatype", modMain.strObjectType, True)
                     UpdateMainSettings("sql", "", True)
                     UpdateMainSettings("odbc", "1", True)
                     TabControl1.SelectedTab = tabSQL
@@ -560,7 +562,9 @@ NextCol:
 
     Private Sub cmboSettings_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmboSettings.SelectedIndexChanged
 
-        ' Changing the profile reloads only the tab that is currently shown.
+        ' Changing the profile reloads only the tab that is currently shown. Mono, unlike .NET, also
+        ' raises this with no selection when Rename or Delete removes the selected profile.
+        If cmboSettings.SelectedIndex = -1 Then Return
         HandleSelectedTab(TabControl1.SelectedTab.Name)
     End Sub
 

@@ -8,7 +8,7 @@ Partial Public Class frmMain
 
     'Required by the Windows Form Designer
 
-    Private Sub btnChangeName_Click(sender As Object, e As EventArgs)
+    Private Sub btnChangeName_Click(sender As Object, e As EventArgs) Handles btnChangeName.Click
         Dim newname = InputBox("Please type in file settings name", "Settings name")
         If newname <> "" Then
             For Each sKey As String In colDataset.Keys
@@ -37,7 +37,7 @@ Partial Public Class frmMain
         curFileSettings = sXMLMainSettings
     End Sub
 
-    Private Sub btnDeleteSettings_Click(sender As Object, e As EventArgs)
+    Private Sub btnDeleteSettings_Click(sender As Object, e As EventArgs) Handles btnDeleteSettings.Click
         ' At least one profile must always remain.
         If cmboSettings.Items.Count = 1 Then
             MsgBox("Cannot delete this settings. There should be at least one settings. ")
@@ -91,7 +91,7 @@ Partial Public Class frmMain
         MsgBox("Saved All Settings Successfully!")
     End Sub
 
-    Private Sub btnGeneral_Click(sender As Object, e As EventArgs)
+    Private Sub btnGeneral_Click(sender As Object, e As EventArgs) Handles btnGeneral.Click
         LoadGeneralFile()
         frmGeneral.dgViewGeneral.DataSource = dsGeneral.Tables(0)
         frmGeneral.ShowDialog()
@@ -496,7 +496,7 @@ Partial Public Class frmMain
     Private Sub btnClients_Click(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub btnReorder_Click(sender As Object, e As EventArgs)
+    Private Sub btnReorder_Click(sender As Object, e As EventArgs) Handles btnReorder.Click
         Dim frmReorder As New frmReorder
         ' The reorder form edits this table directly. On OK the new order is saved and the combo
         ' is refilled in that order.
