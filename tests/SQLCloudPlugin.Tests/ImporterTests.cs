@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
+using System.Data.Odbc;
 using System.IO;
 using System.Linq;
 using System.Text;
@@ -20,6 +21,24 @@ namespace SQLCloudPlugin.Tests
         // Writes a pushed file named <id>.xml and answers the Base64 of its path, as the server hands it on.
         static string Push(string id, string statement, Dictionary<string, string> settings, params string[][] rows)
         {
+            return Push(id, statement, "Driver=SQLite3;Database=" + Db, "ODBC", Tables(settings, rows));
+        }
+
+        static string Push(string id, string statement, string connection, string clientType, DataSet ds)
+        {
+            var sql = ds.Tables.Add("sql_settings");
+            sql.Columns.Add("statement");
+            sql.Columns.Add("connection");
+            sql.Columns.Add("client_type");
+            sql.Rows.Add(statement, connection, clientType);
+            string file = Path.Combine(Dir, id + ".xml");
+            ds.WriteXml(file);
+            return Convert.ToBase64String(Encoding.UTF8.GetBytes(file));
+        }
+
+        // The settings_table and trn_table of a pushed file, as the importer reads them into one DataSet.
+        static DataSet Tables(Dictionary<string, string> settings, params string[][] rows)
+        {
             var ds = new DataSet();
             var settingsTable = ds.Tables.Add("settings_table");
             settingsTable.Columns.Add("key");
@@ -31,14 +50,7 @@ namespace SQLCloudPlugin.Tests
                 trn.Columns.Add(column);
             foreach (string[] row in rows)
                 trn.Rows.Add(row);
-            var sql = ds.Tables.Add("sql_settings");
-            sql.Columns.Add("statement");
-            sql.Columns.Add("connection");
-            sql.Columns.Add("client_type");
-            sql.Rows.Add(statement, "Driver=SQLite3;Database=" + Db, "ODBC");
-            string file = Path.Combine(Dir, id + ".xml");
-            ds.WriteXml(file);
-            return Convert.ToBase64String(Encoding.UTF8.GetBytes(file));
+            return ds;
         }
 
         static Dictionary<string, string> Markers()
@@ -107,6 +119,79 @@ namespace SQLCloudPlugin.Tests
 
             Assert.Equal(TransactionResponse.ResultType.SUCCESS, response.Result);
             Assert.Equal("[[BellatroID]]{{doc_prefix}}#LINES#", response.TxnNumber);
+        }
+
+        // The SQL Server stand-in's database Plugin (a SQLite file in SQLSERVER_DATA) with a table
+        // orders (kept: pooled connections hold it open), and a SQL login for it; answers the connection string.
+        static string PluginDatabase()
+        {
+            string data = Environment.GetEnvironmentVariable("SQLSERVER_DATA");
+            Sqlite(Path.Combine(data, "master.db"), "CREATE TABLE IF NOT EXISTS logins(name, password)");
+            Sqlite(Path.Combine(data, "master.db"), "INSERT INTO logins SELECT 'plugin', 'pw' WHERE NOT EXISTS (SELECT 1 FROM logins WHERE name = 'plugin')");
+            Sqlite(Path.Combine(data, "Plugin.db"), "CREATE TABLE IF NOT EXISTS orders(doc TEXT, item TEXT, qty INT)");
+            return "Data Source=127.0.0.1," + Environment.GetEnvironmentVariable("SQLSERVER_PORT") + ";Initial Catalog=Plugin;User ID=plugin;Password=pw";
+        }
+
+        static DataTable Sqlite(string file, string sql)
+        {
+            using (var connection = new OdbcConnection("Driver=SQLite3;Database=" + file))
+            {
+                connection.Open();
+                var table = new DataTable();
+                table.Load(new OdbcCommand(sql, connection).ExecuteReader());
+                return table;
+            }
+        }
+
+        [Fact]
+        public void CommitRemoteTransactionWithResponseRunsScriptOnSqlServer()
+        {
+            string connection = PluginDatabase();
+            string script = "#LINES#INSERT INTO dbo.orders VALUES (N'[[BellatroID]]', N'[[ItemCode]]', [[Qty]])\nGO\n#LINES#" +
+                "SELECT 1, COUNT(*) FROM [dbo].[orders] WHERE doc = N'[[BellatroID]]'";
+
+            var response = new Importer().CommitRemoteTransactionWithResponse(Push("ORD-11", script, connection, "SQL",
+                Tables(Markers(), new[] { "ORD-11", "A1", "2" }, new[] { "ORD-11", "B2", "5" })));
+
+            Assert.Equal(TransactionResponse.ResultType.SUCCESS, response.Result);
+            Assert.Equal("2", response.TxnNumber);
+        }
+
+        // The stored procedure sponline_name gets the transaction's rows as its table parameter and
+        // approves them when their quantities add up to 10 or less.
+        static TransactionResponse CommitThroughProcedure(params string[][] rows)
+        {
+            File.WriteAllText(Path.Combine(Environment.GetEnvironmentVariable("SQLSERVER_DATA"), "sp_commit_order.sql"),
+                "INSERT INTO orders SELECT c1, c2, c3 FROM lines WHERE (SELECT SUM(c3) FROM lines) <= 10;\n" +
+                "SELECT SUM(c3) <= 10 AS is_approved, CASE WHEN SUM(c3) <= 10 THEN '' ELSE 'quantity over 10' END AS html FROM lines");
+            var settings = new Dictionary<string, string>
+            {
+                { "sql_connection", PluginDatabase() }, { "sponline_name", "sp_commit_order" },
+                { "sponline_table_fields", "BellatroID, ItemCode, Qty" }, { "sponline_table_param", "lines" },
+                { "sponline_approved_param", "is_approved" }, { "sponline_html_param", "html" },
+            };
+            DataSet ds = Tables(settings, rows);
+            return new Importer().CommitTransaction(null, ds.Tables["trn_table"], ds.Tables["settings_table"], null, 0);
+        }
+
+        [Fact]
+        public void CommitTransactionApprovedByStoredProcedure()
+        {
+            var response = CommitThroughProcedure(new[] { "ORD-12", "A1", "2" }, new[] { "ORD-12", "B2", "5" });
+
+            Assert.Equal(TransactionResponse.ResultType.SUCCESS, response.Result);
+            Assert.True(Guid.TryParse(response.TxnNumber, out _));
+            var orders = Sqlite(Path.Combine(Environment.GetEnvironmentVariable("SQLSERVER_DATA"), "Plugin.db"), "SELECT doc || ':' || item || ':' || qty FROM orders WHERE doc = 'ORD-12'");
+            Assert.Equal(new[] { "ORD-12:A1:2", "ORD-12:B2:5" }, orders.Rows.Cast<DataRow>().Select(row => row[0].ToString()));
+        }
+
+        [Fact]
+        public void CommitTransactionRefusedByStoredProcedure()
+        {
+            var response = CommitThroughProcedure(new[] { "ORD-13", "A1", "20" });
+
+            Assert.Equal(TransactionResponse.ResultType.OnlineResponse_Failure, response.Result);
+            Assert.Equal("quantity over 10", response.Message);
         }
     }
 }
