@@ -108,7 +108,7 @@ Public Class frmMain_3
         End If
 
         If trn_status = "" Then
-            cmboTranType.SelectedText = "Regular"
+            cmboStatus.SelectedText = "Regular"
         End If
 
         Try

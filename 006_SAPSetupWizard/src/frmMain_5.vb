@@ -2,7 +2,7 @@ Imports System.Configuration
 
 Public Class frmMain_5
     ''' <summary>
-    ''' Every close, including the one raised by Application.Exit in Finish, starts the log upload.
+    ''' Every close, including the one in Finish, starts the log upload.
     ''' A second close while the worker is busy makes RunWorkerAsync throw, and that is caught here.
     ''' </summary>
     Private Sub frmMain_5_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -28,7 +28,9 @@ Public Class frmMain_5
             System.Diagnostics.Process.Start(Web.HttpUtility.UrlPathEncode(ConfigurationSettings.AppSettings("JalnoNorBO_Link") + "?a=" + apiuser + "&b=" + apipass + "&StartPage=FilterManager"))
         End If
         WriteWizardLog("finished - exiting")
-        Application.Exit()
+        ' Only this form closes: the hidden steps keep the message loop running until
+        ' RunWorkerCompleted ends the program after the upload.
+        Me.Close()
 
         Try
 
