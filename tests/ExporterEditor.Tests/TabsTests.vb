@@ -1,0 +1,35 @@
+Imports ExporterEditor
+
+Public Class TabsTests
+    <Fact>
+    Public Sub EachTabEditsTheSelectedProfilesTableAndSaveWritesThemAll()
+        Dim main As frmMain = FirstRun("P1", "Items", "Delimited")
+        Click(main.btnAddSettings, Wizard("P2", "Items", "Excel"))
+        Dim edited As New Dictionary(Of String, DataTable)
+        For Each tab As TabPage In main.TabControl1.TabPages
+            main.TabControl1.SelectedTab = tab
+            For Each grid In tab.Controls.OfType(Of DataGridView)().Where(Function(g) g.Visible)
+                grid.Rows(0).Cells(grid.Columns.Count - 1).Value = "v-" & tab.Text
+                edited(tab.Text) = CType(grid.DataSource, DataTable)
+            Next
+        Next
+        Dim message As String = Nothing
+        Click(main.btnSaveAllSettings, Sub(f)
+                                           message = UiDriver.Message(f)
+                                           Answer(f, "OK")
+                                       End Sub)
+
+        Assert.Equal("Saved All Settings Successfully!", message)
+        Assert.Equal(11, edited.Count)
+        For Each entry In edited
+            Dim file As String = entry.Value.DataSet.DataSetName
+            Dim ds As New DataSet()
+            ds.ReadXml(Dir & file & ".xml")
+            Assert.Equal(file, ds.DataSetName)
+            Dim saved As DataRow = ds.Tables("P2").Rows(0)
+            Assert.Equal("v-" & entry.Key, saved(saved.Table.Columns.Count - 1))
+            Assert.DoesNotContain("v-" & entry.Key, ds.Tables("P1").Rows(0).ItemArray)
+        Next
+        main.Close()
+    End Sub
+End Class
