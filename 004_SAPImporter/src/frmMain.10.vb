@@ -38,9 +38,8 @@ Partial Public Class frmMain
             If GetSettings("force_trn_type", "").Trim <> "" Then
                 trnDocSubType = GetSettings("force_trn_type", "")
             End If
-            ' trn_status is not lower-cased here, so it must be exactly "regular" or "draft" to
-            ' create a document below.
-            trnDocStatus = GetSettings("trn_status", "")
+            ' The wizard saves trn_status as "Regular" or "Draft"; it is lower-cased as the file runs do.
+            trnDocStatus = GetSettings("trn_status", "").ToLower
             Select Case trnDocSubType
                 Case "82"
                     trnDocSubType = "sales order"

@@ -202,6 +202,7 @@ Partial Public Class frmMain
 
 
     Public Sub SendNotification(ByVal body As String, ByVal logLevel As GPCommon.Loggly.LogLevelType, ByVal action As String)
+        GPCommon.Loggly.SendLog(GetSettings("loggly_url", ""), body, logLevel, action)
     End Sub
 
 

@@ -278,10 +278,10 @@ Partial Public Class frmMain
                         If stgtval = "1" Then card.DeferredTax = BoYesNoEnum.tYES
                         If stgtval = "0" Then card.DeferredTax = BoYesNoEnum.tNO
                     End If
-                ' Any unmatched target is taken as a user field name on the account, so it must
-                ' match an existing field exactly.
+                ' Any other target but the Addresses.* ones, which the address step below reads,
+                ' is taken as a user field name on the account, so it must match an existing field.
                 Case Else
-                    If stgtval <> "" Then
+                    If stgtval <> "" And Not stgtfld.StartsWith("Addresses.") Then
                         WriteDebugLog("adding custom field " & stgtfld & " value: " & stgtval)
                         card.UserFields.Fields.Item(stgtfld).Value = stgtval
                     End If

@@ -513,8 +513,8 @@ Partial Public Class frmMain
 
     Private Sub HandleFileAfterProcess(ByVal sFile As String)
         ' The archive folder is created on first use.
-        If Not Directory.Exists(GetFilePath(GetSettings("processed", "processed"))) Then
-            Directory.CreateDirectory(GetFilePath(GetSettings("processed", "processed")))
+        If Not System.IO.Directory.Exists(GetFilePath(GetSettings("processed", "processed"))) Then
+            System.IO.Directory.CreateDirectory(GetFilePath(GetSettings("processed", "processed")))
         End If
         ' A failed copy is ignored. The source file is deleted afterwards whether or not the copy
         ' succeeded.

@@ -33,7 +33,7 @@ Partial Public Class frmMain
     Private sFailedReason As String
     Private RunFromOnline As Boolean = False
     Dim CurrentOnlineFile As String = ""
-    Dim trnType, trnTable, sGrandTotal As String, sDocEntry As String = "", sTxnNumber, sSubTotal, sTaxPercentage, sTaxAmount As String
+    Dim trnType, sSubTotal As String
     Dim PepperiId As String
     Dim OnlineFullDataSet As DataSet
     Dim OnlineSettingsTbl As DataTable
@@ -52,7 +52,7 @@ Partial Public Class frmMain
     Shared Sub New()
         Dim currentDomain As AppDomain = AppDomain.CurrentDomain
     End Sub
-    Dim ResponseAccountID As String = "", ResponseActivityID As String = "", ResponsePaymentID As String = ""
+    Dim ResponseAccountID As String = ""
     Dim webhookObjectType As String = ""
     Dim Base64OriginalFileName As String
 
@@ -157,6 +157,7 @@ Partial Public Class frmMain
         ElseIf GetSettings("servertype", "") = "2014" Then
             Company.DbServerType = TorneVoCOM.BoDataServerTypes.dst_MSSQL2014
         ElseIf GetSettings("servertype", "") = "2016" Then
+            Company.DbServerType = TorneVoCOM.BoDataServerTypes.dst_MSSQL2016
         ElseIf GetSettings("servertype", "").ToString().ToLower() = "hana" Then
             Company.DbServerType = TorneVoCOM.BoDataServerTypes.dst_HANADB
         End If
