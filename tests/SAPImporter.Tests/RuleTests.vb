@@ -1,0 +1,96 @@
+Imports System.Xml.Linq
+
+''' <summary>The rules and branches that the jobs rest on.</summary>
+Public Class RuleTests
+
+    <Fact>
+    Public Sub OnlineDraftStatusAsTheWizardSavesItMakesADraftOfTheOrder()
+        LayOut()
+        Sql("INSERT INTO OCRD(CardCode, CardName) VALUES ('C100', 'Acme Ltd')")
+        Edit("pushed/order.xml", "<value>Regular</value>", "<value>Draft</value>")
+
+        Run(Pushed("order.xml")).Dispose()
+
+        Assert.Equal({"C100|" & CInt(TorneVoCOM.BoObjectTypes.oOrders)}, Sql("SELECT CardCode, DocObjectCode FROM ODRF"))
+        Assert.Empty(Sql("SELECT * FROM ORDR"))
+        Assert.Equal("OnlineResponse_Success", Reply().Element("Result").Value)
+    End Sub
+
+    <Fact>
+    Public Sub OnlineOrderPushedAgainIsNotAddedTwice()
+        LayOut()
+        Sql("INSERT INTO OCRD(CardCode, CardName) VALUES ('C100', 'Acme Ltd')")
+        File.Copy(Dir & "pushed/order.xml", Dir & "pushed/again.xml")
+
+        Run(Pushed("order.xml")).Dispose()
+        Run(Pushed("again.xml")).Dispose()
+
+        Assert.Equal({"1"}, Sql("SELECT DocEntry FROM ORDR"))
+        Assert.Equal("1", Reply().Element("TxnNumber").Value)
+        Assert.Contains("Transaction <b><u>already exists</u></b> in SAP Business One!", Reply().Element("Message").Value)
+    End Sub
+
+    <Fact>
+    Public Sub SchedulerFailedOrderGoesToFailedWithItsReasonAndANotification()
+        LayOut()
+        For Each name In {"Account_C100.xml", "ACTV_1.xml", "CONT_1.xml"}
+            File.Delete(Dir & "in/" & name)
+        Next
+
+        Run().Dispose()
+
+        Assert.Equal({"ORDER_1001.xml"}, Names("failed"))
+        Dim failed As New DataSet()
+        failed.ReadXml(Dir & "failed/ORDER_1001.xml")
+        Assert.Equal("Business partner not found: C100", failed.Tables(0).Rows(1)("ErrorMessage"))
+        Assert.Contains("""message"":""Order update NOT commited. file name: " & Dir & "in/ORDER_1001.xml Error Description: Business partner not found: C100"",""level"":""Error""", Posted("/Notification").Last())
+        Assert.Empty(Sql("SELECT * FROM ORDR"))
+    End Sub
+
+    <Fact>
+    Public Sub SchedulerWithoutCompanyKeepsTheOrderForTheNextRunButFailsTheAccount()
+        LayOut()
+        File.Delete(Dir & "in/ACTV_1.xml")
+        File.Delete(Dir & "in/CONT_1.xml")
+        File.Delete(Dir & "company/SBODEMO.db")
+
+        Run().Dispose()
+
+        Assert.Equal({"ORDER_1001.xml"}, Names("in"))
+        Assert.Equal({"Account_C100.xml"}, Names("failed"))
+    End Sub
+
+    <Fact>
+    Public Sub SchedulerUpdatesAnExistingAccountAndItsAddressesInPlace()
+        LayOut()
+        Run().Dispose()
+        File.WriteAllText(Dir & "in/Account_C100.xml", File.ReadAllText(Dir & "examples/in/Account_C100.xml").Replace("Acme Ltd", "Acme Group").Replace("Haifa", "Akko"))
+
+        Run().Dispose()
+
+        Assert.Equal({"C100|Acme Group"}, Sql("SELECT CardCode, CardName FROM OCRD"))
+        Assert.Equal({"Pep.Addresses.ShipTo|Akko", "Pep.Addresses.BillTo|Akko"}, Sql("SELECT AddressName, City FROM CRD1 ORDER BY LineNum"))
+    End Sub
+
+    <Fact>
+    Public Sub SchedulerUpdatesTheActivityItsFileNames()
+        LayOut()
+        Run().Dispose()
+        File.WriteAllText(Dir & "in/ACTV_2.xml", File.ReadAllText(Dir & "examples/in/ACTV_1.xml").Replace("<ExternalID></ExternalID>", "<ExternalID>1</ExternalID>").Replace("Quarterly visit", "Visit moved"))
+
+        Run().Dispose()
+
+        Assert.Equal({"1|Visit moved"}, Sql("SELECT ClgCode, Notes FROM OCLG"))
+    End Sub
+
+    <Fact>
+    Public Sub SchedulerInOnlineModeLeavesDocumentFilesToTheServer()
+        LayOut()
+        Edit("MainSettings.xml", "<settings><key>print</key>", "<settings><key>online_mode</key><value>1</value></settings><settings><key>print</key>")
+
+        Run().Dispose()
+
+        Assert.Equal({"ORDER_1001.xml"}, Names("in"))
+        Assert.Equal({"ACTV_1.xml", "Account_C100.xml", "CONT_1.xml"}, Names("processed"))
+    End Sub
+End Class
