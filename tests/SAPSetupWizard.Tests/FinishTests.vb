@@ -18,6 +18,7 @@ Public Class FinishTests
                                         last.chkOpenBO.Checked = False
                                         last.BeginInvoke(New Action(AddressOf last.btnFinish.PerformClick))
                                     End Sub
+            Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
             Application.Run(login)
             Assert.True(False, "the message loop ended before the log upload ended the program")
         End If

@@ -52,6 +52,8 @@ Friend Module Wizard
                                    End If
                                End Sub
         timer.Start()
+        ' As in the program's message loop, a worker's RunWorkerCompleted then runs on this thread.
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         start()
         Dim deadline As Date = Now.AddSeconds(seconds)
         While Not done() AndAlso Now < deadline
