@@ -132,7 +132,7 @@ namespace SqlServer
             WriteDone(0xFD, affected >= 0 ? 0x10 : 0, 0, affected);
         }
 
-        // An RPC: sp_executesql, or a stored procedure, which is the SQL file <datafolder>/<name>.sql.
+        // An RPC: a stored procedure, which is the SQL file <datafolder>/<name>.sql.
         // A table-valued parameter @T is the temporary table T with columns c1, c2, ... in its order;
         // output parameters take the values of the columns of their names (or else of their order)
         // in the last row that the procedure returns.
@@ -141,7 +141,7 @@ namespace SqlServer
             done = 0xFE;
             pos = BitConverter.ToInt32(inp, 0);
             int nameLength = R16();
-            string proc = nameLength == 0xFFFF ? (R16() == 10 ? "sp_executesql" : "") : RStr(nameLength);
+            string proc = nameLength == 0xFFFF ? "#" + R16() : RStr(nameLength);
             R16();
             var prms = new List<Param>();
             while (pos < inp.Length && inp[pos] != 0x80 && inp[pos] != 0xFF)
@@ -151,18 +151,9 @@ namespace SqlServer
                 prms.Add(p);
             }
             Console.WriteLine(database + ": exec " + proc + " " + string.Join(", ", prms.Select(p => p.Name + (p.Output ? " output" : ""))));
-            string sql;
-            if (proc == "sp_executesql")
-            {
-                sql = (string)prms[0].Value;
-                prms.RemoveRange(0, Math.Min(2, prms.Count));
-            }
-            else
-            {
-                string file = Path.Combine(folder, proc.Split('.').Last().Trim('[', ']') + ".sql");
-                if (!File.Exists(file)) throw new SqlError(2812, "Could not find stored procedure '" + proc + "'.");
-                sql = File.ReadAllText(file);
-            }
+            string file = Path.Combine(folder, proc.Split('.').Last().Trim('[', ']') + ".sql");
+            if (!File.Exists(file)) throw new SqlError(2812, "Could not find stored procedure '" + proc + "'.");
+            string sql = File.ReadAllText(file);
             var tables = prms.Where(p => p.Type.T == 0xF3).ToList();
             lastNames = null;
             lastRow = null;
