@@ -371,6 +371,15 @@ NextCol:
                 cmboSettings.SelectedIndex = cmboSettings.FindStringExact(modMain.strSettingID)
 
             End If
+            ' The type box is set only now that the new profile is selected, since its change
+            ' handler writes the type into the selected profile's main settings.
+            Try
+                ' FindStringExact returns -1 when no entry matches, which clears the selection.
+                ' Any exception here is ignored so the wizard still goes on.
+                cmboTypes.SelectedIndex = cmboTypes.FindStringExact(modMain.strObjectType)
+            Catch ex As Exception
+
+            End Try
 
 
             ' Stores the choices from the source dialog as main settings. "sql" and "odbc" act as
@@ -393,7 +402,6 @@ NextCol:
                     UpdateMainSettings("sql", "", True)
                     UpdateMainSettings("odbc", "", True)
                 Case SourceType.SQL
-                    UpdateMainSettings("datatype", modMain.strObjectType, True)
                     UpdateMainSettings("sql", "1", True)
                     UpdateMainSettings("odbc", "", True)
                     Dim sT As String = GetSettings("odbc")
@@ -401,7 +409,6 @@ NextCol:
 
 
                 Case SourceType.ODBC
-                    UpdateMainSettings("datatype", modMain.strObjectType, True)
                     UpdateMainSettings("sql", "", True)
                     UpdateMainSettings("odbc", "1", True)
                     TabControl1.SelectedTab = tabSQL

@@ -34,15 +34,8 @@ Public Class frmSource
                     Exit Sub
                 End If
             Else
+                ' frmMain shows this type once the new profile is selected (CreateNewSettingfile).
                 strObjectType = cmbObject.SelectedItem.ToString()
-                Try
-                    ' FindStringExact returns -1 when no entry matches, which clears the selection
-                    ' in frmMain. Any exception here is ignored so the wizard still goes on.
-                    frmMain.cmboTypes.SelectedIndex = frmMain.cmboTypes.FindStringExact(strObjectType)
-                Catch ex As Exception
-
-                End Try
-
             End If
         End If
 

@@ -35,6 +35,7 @@ Public Class ProfileTests
         Assert.Equal("Fixed1.txt", fixedKeys("source"))
         Assert.Equal("8,12", fixedKeys("fixed_cols"))
         Assert.Equal("1", fixedKeys("headers"))
+        Assert.Equal("Items", fixedKeys("datatype"))
         Dim excelKeys = Keys("MainSettings", "Excel1")
         Assert.Equal("Excel1.txt", excelKeys("source"))
         Assert.Equal("Accounts", excelKeys("datatype"))

@@ -6,11 +6,18 @@ Public Class TabsTests
         Dim main As frmMain = FirstRun("P1", "Items", "Delimited")
         Click(main.btnAddSettings, Wizard("P2", "Items", "Excel"))
         Dim edited As New Dictionary(Of String, DataTable)
+        Dim values As New Dictionary(Of String, Object)
         For Each tab As TabPage In main.TabControl1.TabPages
             main.TabControl1.SelectedTab = tab
             For Each grid In tab.Controls.OfType(Of DataGridView)().Where(Function(g) g.Visible)
-                grid.Rows(0).Cells(grid.Columns.Count - 1).Value = "v-" & tab.Text
-                edited(tab.Text) = CType(grid.DataSource, DataTable)
+                ' The value goes in the table's last column; on the Columns tab that is bellatro, a
+                ' list of the data type's API fields.
+                Dim table As DataTable = CType(grid.DataSource, DataTable)
+                Dim column As DataGridViewColumn = grid.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = table.Columns(table.Columns.Count - 1).ColumnName)
+                Dim cell As DataGridViewCell = grid.Rows(0).Cells(column.Index)
+                values(tab.Text) = If(TypeOf cell Is DataGridViewComboBoxCell, CType(cell, DataGridViewComboBoxCell).Items(1), "v-" & tab.Text)
+                cell.Value = values(tab.Text)
+                edited(tab.Text) = table
             Next
         Next
         Dim message As String = Nothing
@@ -27,8 +34,8 @@ Public Class TabsTests
             ds.ReadXml(Dir & file & ".xml")
             Assert.Equal(file, ds.DataSetName)
             Dim saved As DataRow = ds.Tables("P2").Rows(0)
-            Assert.Equal("v-" & entry.Key, saved(saved.Table.Columns.Count - 1))
-            Assert.DoesNotContain("v-" & entry.Key, ds.Tables("P1").Rows(0).ItemArray)
+            Assert.Equal(values(entry.Key), saved(saved.Table.Columns.Count - 1))
+            Assert.DoesNotContain(values(entry.Key), ds.Tables("P1").Rows(0).ItemArray)
         Next
         main.Close()
     End Sub
