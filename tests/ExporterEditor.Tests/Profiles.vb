@@ -27,7 +27,7 @@ Public Module Profiles
 
     ''' <summary>Starts the program in an empty folder and makes its first profile.</summary>
     Public Function FirstRun(ByVal id As String, ByVal objectType As String, ByVal source As String) As frmMain
-        UiDriver.ClearBaseDirectory()
+        ClearBaseDirectory()
         Dim main As frmMain = Global.ExporterEditor.My.MyProject.Forms.frmMain
         Assert.True(Until(AddressOf main.Show, Function() main.Visible, Wizard(id, objectType, source)))
         Return main
@@ -48,4 +48,15 @@ Public Module Profiles
         Next
         Return values
     End Function
+
+    ''' <summary>Removes what an earlier test left: the files beside the program, its open forms and the wizard's result.</summary>
+    Public Sub ClearBaseDirectory()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Close()
+        Next
+        ExporterEditor.modMain.isCreateNewSettings = False
+        For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.xml")
+            File.Delete(f)
+        Next
+    End Sub
 End Module

@@ -3,6 +3,7 @@ Imports System.Reflection
 ''' <summary>
 ''' Runs the program's forms on the test thread: Until starts an action and pumps messages while a
 ''' timer hands each newly active form to the test's handler, which fills it and clicks as a user would.
+''' SAPSetupWizard.Tests compiles this file too.
 ''' </summary>
 Public Module UiDriver
     Public Function Until(ByVal start As Action, ByVal done As Func(Of Boolean), ByVal onForm As Action(Of Form), Optional ByVal seconds As Integer = 30) As Boolean
@@ -21,6 +22,8 @@ Public Module UiDriver
                                    End If
                                End Sub
         timer.Start()
+        ' As in the program's message loop, a worker's RunWorkerCompleted then runs on this thread.
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         start()
         Dim deadline As Date = Now.AddSeconds(seconds)
         While Not done() AndAlso Now < deadline
@@ -54,14 +57,4 @@ Public Module UiDriver
         Throw New InvalidOperationException("no button " & button & " on " & box.Text)
     End Sub
 
-    ''' <summary>Removes what an earlier test left: the files beside the program, its open forms and the wizard's result.</summary>
-    Public Sub ClearBaseDirectory()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Close()
-        Next
-        ExporterEditor.modMain.isCreateNewSettings = False
-        For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.xml")
-            File.Delete(f)
-        Next
-    End Sub
 End Module

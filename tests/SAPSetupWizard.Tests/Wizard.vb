@@ -1,5 +1,4 @@
 Imports System.Configuration
-Imports System.Reflection
 Imports Mono.Data.Sqlite
 Imports Newtonsoft.Json.Linq
 
@@ -8,8 +7,8 @@ Imports Newtonsoft.Json.Linq
 
 ''' <summary>
 ''' Runs the wizard's steps on the test thread as the program joins them (its default form
-''' instances, its App.config settings pointed at the stand-ins of tests/run.sh), with a timer that
-''' hands each newly shown form, a step or a message box, to the test, which acts as a user would.
+''' instances, its App.config settings pointed at the stand-ins of tests/run.sh); UiDriver hands each
+''' newly shown form, a step or a message box, to the test, which acts as a user would.
 ''' </summary>
 Friend Module Wizard
     Private settingsLoaded As Boolean
@@ -34,48 +33,6 @@ Friend Module Wizard
         runner.Save(ConfigurationSaveMode.Modified)
         ConfigurationManager.RefreshSection("appSettings")
         settingsLoaded = True
-    End Sub
-
-    Public Function Until(ByVal start As Action, ByVal done As Func(Of Boolean), ByVal onForm As Action(Of Form), Optional ByVal seconds As Integer = 30) As Boolean
-        Dim seen As Form = Nothing
-        Dim timer As New Timer With {.Interval = 200}
-        AddHandler timer.Tick, Sub()
-                                   Dim active As Form = Nothing
-                                   For Each f As Form In Application.OpenForms
-                                       If f.Visible Then active = f
-                                   Next
-                                   If active IsNot Nothing AndAlso active IsNot seen Then
-                                       seen = active
-                                       ' Acting later from the message loop, not inside Tick, lets
-                                       ' the timer go on ticking while a dialog that it opens is modal.
-                                       active.BeginInvoke(onForm, active)
-                                   End If
-                               End Sub
-        timer.Start()
-        ' As in the program's message loop, a worker's RunWorkerCompleted then runs on this thread.
-        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-        start()
-        Dim deadline As Date = Now.AddSeconds(seconds)
-        While Not done() AndAlso Now < deadline
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        timer.Stop()
-        Return done()
-    End Function
-
-    ''' <summary>The text of a message box (Mono's MessageBox form keeps it in a private field), else Nothing.</summary>
-    Public Function Message(ByVal box As Form) As String
-        Dim field As FieldInfo = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-        If field Is Nothing Then Return Nothing
-        Return CStr(field.GetValue(box))
-    End Function
-
-    Public Sub Answer(ByVal box As Form, ByVal button As String)
-        For Each c As Control In box.Controls
-            If TypeOf c Is Button AndAlso c.Text = button Then CType(c, Button).PerformClick() : Return
-        Next
-        Throw New InvalidOperationException("no button " & button & " on " & box.Text)
     End Sub
 
     ''' <summary>The requests that the web API stand-in recorded whose path ends with this.</summary>
