@@ -128,6 +128,7 @@ Partial Public Class frmMain
                 End If
             Case "purchase invoice"
                 If trnDocStatus = "regular" Then
+                    trnTable = "OPCH"
                     doc = Company.GetBusinessObject(BoObjectTypes.oPurchaseInvoices)
                 ElseIf trnDocStatus = "draft" Then
                     trnTable = "ODRF"
