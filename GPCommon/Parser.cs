@@ -29,6 +29,13 @@ namespace GPCommon
         public string GetParsedTransaction(string script, DataTable trnTable, DataTable settingsTable, string rowFilter)
         {
             DataRow[] rows = trnTable.Select(rowFilter);
+            script = Fill(script, settingStart, settingEnd, key =>
+            {
+                foreach (DataRow row in settingsTable.Rows)
+                    if (row["key"].ToString() == key)
+                        return row["value"].ToString();
+                return null;
+            });
             string[] parts = linesMarker == "" ? new[] { script } : script.Split(new[] { linesMarker }, StringSplitOptions.None);
             var result = new StringBuilder();
             for (int i = 0; i < parts.Length; i++)
@@ -39,13 +46,7 @@ namespace GPCommon
                     foreach (DataRow row in rows)
                         result.Append(FillFields(parts[i], row));
             }
-            return Fill(result.ToString(), settingStart, settingEnd, key =>
-            {
-                foreach (DataRow row in settingsTable.Rows)
-                    if (row["key"].ToString() == key)
-                        return row["value"].ToString();
-                return null;
-            });
+            return result.ToString();
         }
 
         // Splits the script at each line that holds only GO, SQL Server's batch separator; the

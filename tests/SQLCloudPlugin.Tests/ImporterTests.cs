@@ -75,12 +75,12 @@ namespace SQLCloudPlugin.Tests
                 "SELECT 1, '{{doc_prefix}}' || sum(qty) || '-' || group_concat(item) FROM lines WHERE doc = '[[BellatroID]]'";
 
             new Importer().CommitRemoteTransaction(Push("ORD-7", script, settings,
-                new[] { "ORD-7", "A1", "2" }, new[] { "ORD-7", "B2", "5" }));
+                new[] { "ORD-7", "A1", "2" }, new[] { "ORD-7", "{{doc_prefix}}B2", "5" }));
 
             string xml = File.ReadAllText(Dir + "result.xml");
             var response = (TransactionResponse)new XmlSerializer(typeof(TransactionResponse)).Deserialize(new StringReader(xml));
             Assert.Equal(TransactionResponse.ResultType.SUCCESS, response.Result);
-            Assert.Equal("SO-7-A1,B2", response.TxnNumber);
+            Assert.Equal("SO-7-A1,{{doc_prefix}}B2", response.TxnNumber);
             Assert.Equal("ORD-7", response.ZendanorID);
             var posted = File.ReadAllLines(Path.Combine(Environment.GetEnvironmentVariable("WEBAPI_DIR"), "requests.log"))
                 .Select(line => new JavaScriptSerializer().Deserialize<Dictionary<string, string>>(line))
