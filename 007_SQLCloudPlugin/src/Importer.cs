@@ -88,7 +88,7 @@ namespace SQLCloudPlugin
                     WriteDebugLog("transaction approved.");
                     _Response.Result = TransactionResponse.ResultType.SUCCESS;
                     _Response.Message = "";
-                    _Response.TxnNumber = resTable.Rows[0][1].ToString();
+                    _Response.TxnNumber = resTable.Columns.Count > 1 ? resTable.Rows[0][1].ToString() : "";
                 }
                 else
                 {
@@ -113,6 +113,7 @@ namespace SQLCloudPlugin
                     WriteDebugLog(sqlEx.ToString());
                     _Response.Result = TransactionResponse.ResultType.FAIL;
                     //code = 1205 means DeadLock
+                    _Response.IsRetry = true;
                     _Response.Message = sqlEx.ToString();
                     _Response.TxnNumber = "";
                 }
@@ -182,10 +183,11 @@ namespace SQLCloudPlugin
             string strTransactionID ="Transaction ID: " + ZendanorID; 
             settingObj = new GPCommon.MainSettings(SettingTable, true, "");
             TransactionResponse _Response = new TransactionResponse();
+            SqlConnection conn = null;
             try
             {
                 string connString = settingObj.GetSettingsFromDbOrConfig("sql_connection", "", false);
-                SqlConnection conn = new SqlConnection(connString);
+                conn = new SqlConnection(connString);
                 WriteDebugLog("opening connection.." + DateTime.Now.ToString());
                 conn.Open();
                 WriteDebugLog("connection is opened" + DateTime.Now.ToString());
@@ -270,6 +272,11 @@ namespace SQLCloudPlugin
                 _Response.DebugMessage = debugMessage;
                 _Response.TxnNumber = "";
             }
+            finally
+            {
+                if (conn != null)
+                    conn.Dispose();
+            }
             return _Response;
         }
 
@@ -344,16 +351,16 @@ namespace SQLCloudPlugin
                 SqlCommand tablesCmd = new SqlCommand(sqlCommand, new SqlConnection(conn));
                 tablesCmd.CommandTimeout = String.IsNullOrEmpty(settingObj.GetSettingsFromDbOrConfig("commandtimeout", "", false)) ? 300 : int.Parse(settingObj.GetSettingsFromDbOrConfig("commandtimeout", "", false));
                 tablesCmd.Connection.Open();
-                dt.Load(tablesCmd.ExecuteReader());
-                tablesCmd.Connection.Close();
+                try { dt.Load(tablesCmd.ExecuteReader()); }
+                finally { tablesCmd.Connection.Close(); }
             }
             else if (SQLTable.Rows[0]["client_type"].ToString() == "ODBC")
             {
                 OdbcCommand tablesCmd = new OdbcCommand(sqlCommand, new OdbcConnection(conn));
                 tablesCmd.CommandTimeout = String.IsNullOrEmpty(settingObj.GetSettingsFromDbOrConfig("commandtimeout", "", false)) ? 300 : int.Parse(settingObj.GetSettingsFromDbOrConfig("commandtimeout", "", false));
                 tablesCmd.Connection.Open();
-                dt.Load(tablesCmd.ExecuteReader());
-                tablesCmd.Connection.Close();
+                try { dt.Load(tablesCmd.ExecuteReader()); }
+                finally { tablesCmd.Connection.Close(); }
             }
 
                         

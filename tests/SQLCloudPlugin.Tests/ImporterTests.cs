@@ -110,6 +110,15 @@ namespace SQLCloudPlugin.Tests
         }
 
         [Fact]
+        public void CommitRemoteTransactionWithResponseApprovesResultWithoutNumber()
+        {
+            var response = new Importer().CommitRemoteTransactionWithResponse(Push("ORD-14", "SELECT 1", Markers(), new[] { "ORD-14", "A1", "1" }));
+
+            Assert.Equal(TransactionResponse.ResultType.SUCCESS, response.Result);
+            Assert.Equal("", response.TxnNumber);
+        }
+
+        [Fact]
         public void EmptyMarkersLeavePlaceholdersInScript()
         {
             var settings = new Dictionary<string, string> { { "doc_prefix", "SO-" } };
@@ -161,12 +170,17 @@ namespace SQLCloudPlugin.Tests
         // approves them when their quantities add up to 10 or less.
         static TransactionResponse CommitThroughProcedure(params string[][] rows)
         {
+            return CommitThroughProcedure("", rows);
+        }
+
+        static TransactionResponse CommitThroughProcedure(string connectionOptions, params string[][] rows)
+        {
             File.WriteAllText(Path.Combine(Environment.GetEnvironmentVariable("SQLSERVER_DATA"), "sp_commit_order.sql"),
                 "INSERT INTO orders SELECT c1, c2, c3 FROM lines WHERE (SELECT SUM(c3) FROM lines) <= 10;\n" +
                 "SELECT SUM(c3) <= 10 AS is_approved, CASE WHEN SUM(c3) <= 10 THEN '' ELSE 'quantity over 10' END AS html FROM lines");
             var settings = new Dictionary<string, string>
             {
-                { "sql_connection", PluginDatabase() }, { "sponline_name", "sp_commit_order" },
+                { "sql_connection", PluginDatabase() + connectionOptions }, { "sponline_name", "sp_commit_order" },
                 { "sponline_table_fields", "BellatroID, ItemCode, Qty" }, { "sponline_table_param", "lines" },
                 { "sponline_approved_param", "is_approved" }, { "sponline_html_param", "html" },
             };
@@ -183,6 +197,15 @@ namespace SQLCloudPlugin.Tests
             Assert.True(Guid.TryParse(response.TxnNumber, out _));
             var orders = Sqlite(Path.Combine(Environment.GetEnvironmentVariable("SQLSERVER_DATA"), "Plugin.db"), "SELECT doc || ':' || item || ':' || qty FROM orders WHERE doc = 'ORD-12'");
             Assert.Equal(new[] { "ORD-12:A1:2", "ORD-12:B2:5" }, orders.Rows.Cast<DataRow>().Select(row => row[0].ToString()));
+        }
+
+        [Fact]
+        public void CommitTransactionGivesBackItsConnection()
+        {
+            // A pool of one connection: the second call gets it only when the first has given it back.
+            foreach (string doc in new[] { "ORD-15", "ORD-16" })
+                Assert.Equal(TransactionResponse.ResultType.SUCCESS,
+                    CommitThroughProcedure(";Max Pool Size=1;Connect Timeout=3", new[] { doc, "A1", "1" }).Result);
         }
 
         [Fact]
