@@ -1,7 +1,8 @@
 Imports TorneVoCOM
 Public Class frmMain_2_1
     ''' <summary>
-    ''' An empty string means success. Anything else is shown to the user by RunWorkerCompleted.
+    ''' An empty string means success. Anything else is shown to the user by RunWorkerCompleted, or
+    ''' by Next when the chosen company's lookup failed.
     ''' </summary>
     Public strResult As String
     Private tblComp As DataTable
@@ -27,9 +28,11 @@ Public Class frmMain_2_1
         End If
     End Sub
     Private Sub btnNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNext.Click
-        strResult = ""
         If cmboSapComp.SelectedItem Is Nothing OrElse cmboSapComp.SelectedItem.ToString = "" Then
             ShowMessage("Please select company.")
+        ElseIf strResult <> "" Then
+            ' The company's lookup failed (SelectedIndexChanged): its values are stale, so the step stays.
+            ShowMessage(strResult)
         ElseIf txtSapPass.Text = "" Or txtSapUser.Text = "" Then
             ShowMessage("Please type in SAP company user and password.")
         Else
@@ -39,8 +42,10 @@ Public Class frmMain_2_1
             strSAPUser = txtSapUser.Text
             strSAPPass = txtSapPass.Text
             ' RunWorkerAsync throws if the worker is still busy. Disabling Next blocks a second
-            ' start until RunWorkerCompleted re-enables it.
+            ' start, and disabling the company list keeps the worker's company, until
+            ' RunWorkerCompleted re-enables them.
             btnNext.Enabled = False
+            cmboSapComp.Enabled = False
             BackgroundWorker1.RunWorkerAsync()
         End If
     End Sub
@@ -81,7 +86,7 @@ Public Class frmMain_2_1
                     strLicenseSRV = strLicenseSRV.Replace("40000", "30000")
                     sboComp = GetSapCompanyObject()
                     WriteWizardLog("license server is : " & sboComp.LicenseServer)
-                    txtCompDB.Text = txtCompDB.Text.Replace("40000", "30000")
+                    txtCompDB.Invoke(Sub() txtCompDB.Text = txtCompDB.Text.Replace("40000", "30000"))
                     connRes = sboComp.Connect()
                     If connRes = 0 Then
                         strResult = ""
@@ -106,11 +111,11 @@ Public Class frmMain_2_1
                 If Not ordr Is Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(ordr)
                 GC.Collect()
             End Try
+            ' A failed connect saves nothing, so the last good settings stay.
+            If strResult <> "" Then Exit Sub
 
             'update connection string of the DB to be the new selected one
             frmMain_2.builder.InitialCatalog = strCompanyDB
-            ' Runs even when the connect failed. strResult then keeps the connect error unless the
-            ' cloud save below fails and replaces it.
             SaveSettings("connection", frmMain_2.builder.ConnectionString, AppDomain.CurrentDomain.BaseDirectory & "GeneralSettings.xml", "")
 
             'save settings to cloud
@@ -171,9 +176,12 @@ Public Class frmMain_2_1
         Else
             picProgress.Visible = False
             ShowMessage(strResult)
+            ' Shown once: the next click connects again.
+            strResult = ""
         End If
-        ' Next is re-enabled whether the step succeeded or failed.
+        ' Next and the company list are re-enabled whether the step succeeded or failed.
         btnNext.Enabled = True
+        cmboSapComp.Enabled = True
     End Sub
     Private Sub frmMain_2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         WriteWizardLog("started 3rd form")
@@ -200,10 +208,12 @@ Public Class frmMain_2_1
         Catch ex As Exception
             strResult = ex.ToString
             WriteWizardLog(strResult)
+            ShowMessage(strResult)
         End Try
     End Sub
     Private Sub cmboSapComp_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cmboSapComp.SelectedIndexChanged
         Try
+            strResult = ""
             If Not tblComp Is Nothing Then
                 If tblComp.Rows.Count > 0 Then
                     ' Quotes are doubled for the DataTable.Select filter. If two companies share a
@@ -235,8 +245,7 @@ Public Class frmMain_2_1
                 End If
             End If
         Catch ex As Exception
-            ' btnNext_Click clears strResult before starting, so errors recorded here are not
-            ' shown to the user.
+            ' btnNext_Click shows this error and stays until a company is picked whose lookup succeeds.
             strResult = ex.ToString
         End Try
     End Sub

@@ -53,11 +53,31 @@ Public Class CompanyStepTests
         Assert.Contains("Initial Catalog=WIZDEMO", body("sql_connection").ToString)
     End Sub
 
+    ''' <summary>A failed connect saves nothing, here or in the cloud.</summary>
     <Fact>
     Public Sub FailedConnectIsShownAndTheStepStays()
         Dim company As frmMain_2_1 = Open("NOSUCHCOMPANY")
+        Dim saves As Integer = Requests("/SaveSettings").Count
+        Dim general As String = If(File.Exists(home & "GeneralSettings.xml"), File.ReadAllText(home & "GeneralSettings.xml"), "")
         Dim shown As String = SqlServerStepTests.NextStep(company.btnNext, Steps.frmMain_3)
         Assert.StartsWith("Problem with connection to SAP. error code=-1" & vbNewLine, shown)
+        Assert.True(company.Visible)
+        Assert.False(Steps.frmMain_3.Visible)
+        Assert.Equal(saves, Requests("/SaveSettings").Count)
+        Assert.Equal(general, If(File.Exists(home & "GeneralSettings.xml"), File.ReadAllText(home & "GeneralSettings.xml"), ""))
+    End Sub
+
+    ''' <summary>A company whose licence server SBO-COMMON does not name: Next shows why and stays.</summary>
+    <Fact>
+    Public Sub FailedCompanyLookupIsShownOnNext()
+        Sql("WIZDEMO", "SELECT 1")
+        Dim company As frmMain_2_1 = Open("WIZDEMO")
+        Sql("SBO-COMMON", "DELETE FROM SLIC")
+        company.cmboSapComp.DroppedDown = True
+        company.cmboSapComp.DroppedDown = False
+        company.cmboSapComp.SelectedItem = "Wizard Demo"
+        Dim shown As String = SqlServerStepTests.NextStep(company.btnNext, Steps.frmMain_3)
+        Assert.Contains("There is no row at position 0", shown)
         Assert.True(company.Visible)
         Assert.False(Steps.frmMain_3.Visible)
     End Sub
