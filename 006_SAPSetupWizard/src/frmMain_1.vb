@@ -44,7 +44,12 @@ Public Class frmMain_1
             startInfo.Arguments = "admin"
             WriteDebugLog("restarting As admin")
 
-            Process.Start(startInfo)
+            Try
+                Process.Start(startInfo)
+            Catch ex As System.ComponentModel.Win32Exception
+                ' The user declined the elevation prompt: the wizard ends without a restart.
+                WriteErrorLog(ex.ToString)
+            End Try
             isExitConfirmed = True
             Application.Exit()
 
