@@ -32,7 +32,7 @@ Public Class frmMain_3
     End Sub
 
     ''' <summary>
-    ''' Next starts disabled and is only enabled once a document type is chosen, so
+    ''' Next is only enabled once a document type is chosen (Load picks Sales Order), so
     ''' cmboTranType.SelectedItem is set here.
     ''' </summary>
     Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
@@ -104,11 +104,11 @@ Public Class frmMain_3
         Dim trn_status As String = ""
 
         If tran_type = "" Then
-            cmboTranType.SelectedText = "Sales Order"
+            tran_type = "Sales Order"
         End If
 
         If trn_status = "" Then
-            cmboStatus.SelectedText = "Regular"
+            trn_status = "Regular"
         End If
 
         Try

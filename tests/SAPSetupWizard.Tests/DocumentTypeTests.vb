@@ -18,7 +18,7 @@ Public Class DocumentTypeTests
     Public Sub ChosenTypeAndStatusAreSentToTheCloud()
         Dim docType As frmMain_3 = Steps.frmMain_3
         docType.Show()
-        Assert.False(docType.btnNext.Enabled)
+        Assert.True(docType.btnNext.Enabled)
         docType.cmboTranType.SelectedItem = "Invoice"
         docType.cmboStatus.SelectedItem = "Draft"
         Dim body As JObject = SaveFrom(docType)
