@@ -159,7 +159,7 @@ Partial Public Class frmMain
                     doc = Company.GetBusinessObject(BoObjectTypes.oStockTransfer)
                 ElseIf trnDocStatus = "draft" Then
                     trnTable = "ODRF"
-                    doc = Company.GetBusinessObject(BoObjectTypes.oStockTransfer)
+                    doc = Company.GetBusinessObject(BoObjectTypes.oDrafts)
                     doc.DocObjectCode = BoObjectTypes.oStockTransfer
                 End If
             Case "inventory transfer request"
@@ -173,7 +173,7 @@ Partial Public Class frmMain
                 End If
             Case "service call"
                 If trnDocStatus = "regular" Then
-                    trnTable = "OCPR"
+                    trnTable = "OSCL"
                     doc = Company.GetBusinessObject(BoObjectTypes.oServiceCalls)
                 ElseIf trnDocStatus = "draft" Then
                     trnTable = "ODRF"
@@ -258,6 +258,7 @@ Partial Public Class frmMain
                         End If
                     Case "purchase order"
                         If trnDocStatus = "regular" Then
+                            trnTable = "OPOR"
                             doc = Company.GetBusinessObject(BoObjectTypes.oPurchaseOrders)
                         ElseIf trnDocStatus = "draft" Then
                             trnTable = "ODRF"
@@ -267,6 +268,7 @@ Partial Public Class frmMain
                         End If
                     Case "purchase invoice"
                         If trnDocStatus = "regular" Then
+                            trnTable = "OPCH"
                             doc = Company.GetBusinessObject(BoObjectTypes.oPurchaseInvoices)
                         ElseIf trnDocStatus = "draft" Then
                             trnTable = "ODRF"
@@ -276,6 +278,7 @@ Partial Public Class frmMain
                         End If
                     Case "purchase request"
                         If trnDocStatus = "regular" Then
+                            trnTable = "OPRQ"
                             doc = Company.GetBusinessObject(BoObjectTypes.oPurchaseRequest)
                         ElseIf trnDocStatus = "draft" Then
                             trnTable = "ODRF"
@@ -285,6 +288,7 @@ Partial Public Class frmMain
                         End If
                     Case "purchase quotation"
                         If trnDocStatus = "regular" Then
+                            trnTable = "OPQT"
                             doc = Company.GetBusinessObject(BoObjectTypes.oPurchaseQuotations)
                         ElseIf trnDocStatus = "draft" Then
                             trnTable = "ODRF"
@@ -314,7 +318,7 @@ Partial Public Class frmMain
                         End If
                     Case "service call"
                         If trnDocStatus = "regular" Then
-                            trnTable = "OCPR"
+                            trnTable = "OSCL"
                             doc = Company.GetBusinessObject(BoObjectTypes.oServiceCalls)
                         ElseIf trnDocStatus = "draft" Then
                             trnTable = "ODRF"
@@ -328,7 +332,7 @@ Partial Public Class frmMain
                             doc = Company.GetBusinessObject(BoObjectTypes.oStockTransfer)
                         ElseIf trnDocStatus = "draft" Then
                             trnTable = "ODRF"
-                            doc = Company.GetBusinessObject(BoObjectTypes.oStockTransfer)
+                            doc = Company.GetBusinessObject(BoObjectTypes.oDrafts)
                             doc.DocObjectCode = BoObjectTypes.oStockTransfer
                         End If
                     Case "inventory transfer request"
@@ -374,12 +378,13 @@ Partial Public Class frmMain
                     ' Single quotes are doubled so a quote in the value cannot close the SQL
                     ' literal.
                     Dim safeValue As String = sourceValue.Replace("'", "''")
-                    ' Checks whether this number already exists in ORDR before using it.
-                    Dim sql = "SELECT DocNum FROM ORDR WHERE DocNum = '" & safeValue & "'"
+                    ' Checks whether this number already exists in the document's own table
+                    ' (trnTable) before using it.
+                    Dim sql = "SELECT DocNum FROM " & trnTable & " WHERE DocNum = '" & safeValue & "'"
                     ' HANA needs the column quoted, because unquoted identifiers are upper-cased
                     ' there.
                     If Company.DbServerType = BoDataServerTypes.dst_HANADB Then
-                        sql = "SELECT ORDR.""DocNum"" FROM ORDR WHERE ORDR.""DocNum"" = '" & safeValue & "'"
+                        sql = "SELECT " & trnTable & ".""DocNum"" FROM " & trnTable & " WHERE " & trnTable & ".""DocNum"" = '" & safeValue & "'"
                     End If
                     WriteDebugLog("running SQL statement :  " & sql)
                     Recset.DoQuery(sql)
@@ -577,12 +582,11 @@ Partial Public Class frmMain
 
                     End If
 
-                ' TaxCode is converted with CDbl before assignment, so a non-numeric code throws
-                ' here.
+                ' TaxCode is the tax code as it stands, such as "VAT17".
                 Case "TaxCode"
                     If sourceValue <> "" Then
                         If doc.Expenses.Count = 0 Then doc.Expenses.Add()
-                        doc.Expenses.TaxCode = CDbl(sourceValue)
+                        doc.Expenses.TaxCode = sourceValue
 
                     End If
 

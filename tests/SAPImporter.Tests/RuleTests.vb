@@ -93,4 +93,45 @@ Public Class RuleTests
         Assert.Equal({"ORDER_1001.xml"}, Names("in"))
         Assert.Equal({"ACTV_1.xml", "Account_C100.xml", "CONT_1.xml"}, Names("processed"))
     End Sub
+
+    ''' <summary>The files of \in but the order, printing off, and the partner C100 in the company.</summary>
+    Private Sub OrderAlone()
+        LayOut()
+        For Each name In {"Account_C100.xml", "ACTV_1.xml", "CONT_1.xml"}
+            File.Delete(Dir & "in/" & name)
+        Next
+        Edit("MainSettings.xml", "<key>print</key><value>1</value>", "<key>print</key><value>0</value>")
+        Sql("INSERT INTO OCRD(CardCode, CardName) VALUES ('C100', 'Acme Ltd')")
+    End Sub
+
+    <Fact>
+    Public Sub SchedulerDraftStockTransferIsADraftAlsoWhenTheFileNamesItsKind()
+        OrderAlone()
+        Edit("sapheaders.xml", "<kind>Sales Order</kind><status>Regular</status>", "<kind>Stock Transfer</kind><status>Draft</status>")
+
+        Run().Dispose()
+        File.WriteAllText(Dir & "in/ORDER_1002.xml", File.ReadAllText(Dir & "examples/in/ORDER_1001.xml").Replace("<WrntyID>", "<Type>Stock Transfer</Type><WrntyID>"))
+        Edit("sapheaders.xml", "<kind>Stock Transfer</kind>", "<kind>Changing</kind>")
+        Run().Dispose()
+
+        Dim transfer As String = "C100|" & CInt(TorneVoCOM.BoObjectTypes.oStockTransfer)
+        Assert.Equal({transfer, transfer}, Sql("SELECT CardCode, DocObjectCode FROM ODRF"))
+        Assert.Empty(Sql("SELECT * FROM OWTR"))
+    End Sub
+
+    <Fact>
+    Public Sub SchedulerInvoiceKeepsItsNumberUnlessItsOwnTableHoldsItAndTakesAnAlphanumericTaxCode()
+        OrderAlone()
+        Sql("INSERT INTO ORDR(DocEntry, DocNum, CardCode) VALUES (1, 1001, 'C100'); INSERT INTO OINV(DocEntry, DocNum, CardCode) VALUES (1, 1002, 'C100')")
+        Edit("sapheaders.xml", "<kind>Sales Order</kind>", "<kind>Invoice</kind>", "<headers><source>@*CardCode*@",
+             "<headers><source>@*WrntyID*@</source><target>DocNum</target></headers><headers><source>'VAT17'</source><target>TaxCode</target></headers><headers><source>@*CardCode*@")
+        File.WriteAllText(Dir & "in/ORDER_1002.xml", File.ReadAllText(Dir & "examples/in/ORDER_1001.xml").Replace("1001", "1002"))
+
+        Run().Dispose()
+
+        ' The order's 1001 is no reason to renumber an invoice; the invoice 1002 already there is.
+        Assert.Equal({"1001", "1002"}, Sql("SELECT DocNum FROM OINV WHERE DocNum IN (1001, 1002) ORDER BY DocNum"))
+        Assert.Equal({"3"}, Sql("SELECT COUNT(*) FROM OINV"))
+        Assert.Equal({"VAT17", "VAT17"}, Sql("SELECT TaxCode FROM INV3"))
+    End Sub
 End Class
