@@ -46,7 +46,8 @@ Partial Public Class frmMain
                     If val <> "" Then doc.Lines.FreeText = val
                 Case "UseBaseUnits"
                     If val <> "" Then
-                        If val <> "" Then
+                        ' As for BackOrder below, only "1" means yes; "0", "N" or any other value means no.
+                        If val = "1" Then
                             doc.Lines.UseBaseUnits = TorneVoCOM.BoYesNoEnum.tYES
                         Else
                             doc.Lines.UseBaseUnits = TorneVoCOM.BoYesNoEnum.tNO
@@ -86,7 +87,8 @@ Partial Public Class frmMain
                 Case "DefectAndBreakup"
                 Case "DeferredTax"
                     If val <> "" Then
-                        If val <> "" Then
+                        ' As for BackOrder below, only "1" means yes; "0", "N" or any other value means no.
+                        If val = "1" Then
                             doc.Lines.DeferredTax = TorneVoCOM.BoYesNoEnum.tYES
                         Else
                             doc.Lines.DeferredTax = TorneVoCOM.BoYesNoEnum.tNO

@@ -134,4 +134,14 @@ Public Class RuleTests
         Assert.Equal({"3"}, Sql("SELECT COUNT(*) FROM OINV"))
         Assert.Equal({"VAT17", "VAT17"}, Sql("SELECT TaxCode FROM INV3"))
     End Sub
+    <Fact>
+    Public Sub SchedulerLineTakesNoForUseBaseUnitsAndDeferredTax()
+        OrderAlone()
+        Edit("in/ORDER_1001.xml", "<Price>12.5</Price>", "<Price>12.5</Price><Base>0</Base>", "<Price>40</Price>", "<Price>40</Price><Base>1</Base>")
+        Edit("sapitems.xml", "</NewDataSet>", "<map><source>@*Base*@</source><target>UseBaseUnits</target></map><map><source>@*Base*@</source><target>DeferredTax</target></map></NewDataSet>")
+
+        Run().Dispose()
+
+        Assert.Equal({"A100|0|0", "B200|1|1"}, Sql("SELECT ItemCode, UseBaseUnits, DeferredTax FROM RDR1 ORDER BY LineNum"))
+    End Sub
 End Class
