@@ -88,7 +88,7 @@ Partial Public Class frmMain
                 Case "CardCode"
 
                     objActivity.CardCode = value
-                Case "ContactDate "
+                Case "ContactDate"
 
                     ' An empty ContactDate is replaced with the current time.
                     objActivity.ContactDate = If(value = "", Now, CDate(value))
@@ -153,7 +153,7 @@ Partial Public Class frmMain
                     End If
                 Case "Fax"
                     objActivity.Fax = value
-                Case "HandledBy "
+                Case "HandledBy"
                     If value <> "" Then
                         objActivity.HandledBy = CInt(value)
                         WriteDebugLog("updated the HandledBy Field . Value : " & value)
@@ -174,7 +174,7 @@ Partial Public Class frmMain
                 Case "Phone"
                     objActivity.Phone = value
 
-                Case "Priority "
+                Case "Priority"
 
                     Select Case value.ToLower
                         Case "high"
@@ -260,7 +260,7 @@ Partial Public Class frmMain
                     If value <> "" Then
                         objActivity.DocType = CInt(value)
                     End If
-                Case "DocTypeEx "
+                Case "DocTypeEx"
                     If value <> "" Then
                         objActivity.DocTypeEx = value
                     End If

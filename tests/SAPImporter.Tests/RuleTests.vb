@@ -144,4 +144,19 @@ Public Class RuleTests
 
         Assert.Equal({"A100|0|0", "B200|1|1"}, Sql("SELECT ItemCode, UseBaseUnits, DeferredTax FROM RDR1 ORDER BY LineNum"))
     End Sub
+
+    <Fact>
+    Public Sub SchedulerOlderActivityPathSetsContactDateHandlerPriorityAndDocumentKind()
+        LayOut()
+        Edit("MainSettings.xml", "<settings><key>print</key>", "<settings><key>activity_new_ver</key><value>0</value></settings><settings><key>print</key>",
+             "<key>print</key><value>1</value>", "<key>print</key><value>0</value>")
+        Edit("in/ACTV_1.xml", "<Details>", "<Date>2026-12-20</Date><Owner>3</Owner><Urgency>High</Urgency><DocKind>17</DocKind><Details>")
+        Edit("sapactivity.xml", "</NewDataSet>", String.Concat({"Date", "ContactDate", "Owner", "HandledBy", "Urgency", "Priority", "DocKind", "DocTypeEx"}.
+            Select(Function(v, i) If(i Mod 2 = 0, "<map><source>@*" & v & "*@</source>", "<target>" & v & "</target></map>"))) & "</NewDataSet>")
+
+        Run().Dispose()
+
+        Assert.Equal({"C100|2026-12-20|3|" & CInt(TorneVoCOM.BoMsgPriorities.pr_High) & "|17|Quarterly visit"}, Sql("SELECT CardCode, date(ActivityDate), HandledBy, Priority, DocTypeEx, Notes FROM OCLG"))
+        Assert.Contains("ACTV_1.xml", Names("processed"))
+    End Sub
 End Class
