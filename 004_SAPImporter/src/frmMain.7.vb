@@ -14,8 +14,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Finds the account by code or free text, maps every mapping row onto it, then adds or updates
-    ''' it, then its addresses, then optionally its contacts. Returns the last result code stored in
-    ''' k, where 0 means success.
+    ''' it, then its addresses, then optionally its contacts. Returns the result code stored in k:
+    ''' 0 means success, else the first step that failed (or the last failing contact).
     ''' </summary>
     Private Function AddUpdateAccountFromDs _
     (ByVal card As TorneVoCOM.BusinessPartners,
@@ -309,8 +309,8 @@ Partial Public Class frmMain
                     sqlstr1 = "SELECT OCRD.""CardCode"" FROM OCRD WHERE CAST(OCRD.""Free_Text"" AS NVARCHAR) = '" & sInternalAcntId.Replace("'", "''") & "'"
                 End If
                 WriteDebugLog("running SQL statement :  " & sqlstr1)
-                ' This reuses rsBpCheck, so the RecordCount checks below now reflect this lookup
-                ' rather than the existence query.
+                ' This reuses rsBpCheck, so the address step below goes by iNewItem rather than by
+                ' its RecordCount.
                 rsBpCheck.DoQuery(sqlstr1)
                 If rsBpCheck.RecordCount > 0 Then
                     sCardCode = rsBpCheck.Fields.Item(0).Value
@@ -336,24 +336,24 @@ Partial Public Class frmMain
 
         'always add the address
         'status on the address could depend on if the card just got addedd
-        If rsBpCheck.RecordCount = 0 Then
+        If iNewItem Then
             ' Reloads the saved card so the addresses attach to the stored record; when sCardCode
             ' is empty there is no key to load.
             card.GetByKey(sCardCode)
-            AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
-            ' The results of these two calls are not kept, so k stays the result of Add.
-            AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
+            ' Each step runs only while the ones before it succeeded, so k keeps the first failure.
+            If k = 0 Then k = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
+            If k = 0 Then k = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
 
         Else
             ' An existing card with no addresses gets new ones; otherwise both address types are
             ' updated in place.
             If card.Addresses.Count = 0 Then
-                k = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
-                k = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
+                If k = 0 Then k = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
+                If k = 0 Then k = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
             Else
-                k = UpdateCardAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
-                ' k ends up as the bill-to result, which replaces the Update result.
-                k = UpdateCardAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
+                ' As above, a failed Update or ship-to step is kept in k.
+                If k = 0 Then k = UpdateCardAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
+                If k = 0 Then k = UpdateCardAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
             End If
         End If
 

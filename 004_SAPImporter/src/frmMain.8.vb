@@ -47,15 +47,16 @@ Partial Public Class frmMain
             Throw New Exception("could not find default address for code: " & card.CardCode)
         End If
         Dim setAdress As Boolean
-        ' Positions the address cursor on the card's current default address. If none matches, the
-        ' last line stays current.
+        ' Positions the address cursor on the card's current default address of this type. If none
+        ' matches, a new line is added for it, so no other address is overwritten.
         For index As Integer = 0 To card.Addresses.Count - 1
             card.Addresses.SetCurrentLine(index)
-            If card.Addresses.AddressName = ExistAddy Then
+            If card.Addresses.AddressName = ExistAddy And card.Addresses.AddressType = addrType Then
                 WriteInfoLog("updating address ... " & vbCrLf)
                 Exit For
             End If
         Next
+        If card.Addresses.AddressName <> ExistAddy Or card.Addresses.AddressType <> addrType Then card.Addresses.Add()
 
         setAdress = UpdateAddressFields(dtMappings, row, card.Addresses, addrType)
 
@@ -71,11 +72,11 @@ Partial Public Class frmMain
 
     Private Function AddNewAddress(ByVal card As TorneVoCOM.BusinessPartners, ByVal dtMappings As DataTable, ByVal row As DataRow, ByVal addrType As TorneVoCOM.BoAddressType) As Integer
         Dim iRet As Integer
+        ' Add runs before the fields are set, so they go to a new line and not over an existing
+        ' address.
+        card.Addresses.Add()
         Dim setAdress As Boolean = UpdateAddressFields(dtMappings, row, card.Addresses, addrType)
         If setAdress Then
-            ' Add runs after the fields are set, so they describe the new line before it is
-            ' appended.
-            card.Addresses.Add()
             iRet = card.Update()
             Dim sErr = Company.GetLastErrorDescription
 

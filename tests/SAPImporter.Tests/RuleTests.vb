@@ -159,4 +159,42 @@ Public Class RuleTests
         Assert.Equal({"C100|2026-12-20|3|" & CInt(TorneVoCOM.BoMsgPriorities.pr_High) & "|17|Quarterly visit"}, Sql("SELECT CardCode, date(ActivityDate), HandledBy, Priority, DocTypeEx, Notes FROM OCLG"))
         Assert.Contains("ACTV_1.xml", Names("processed"))
     End Sub
+
+    <Fact>
+    Public Sub SchedulerAccountGoesToFailedWhenTheCompanyRefusesItsAddressOrItsUpdate()
+        LayOut()
+        For Each name In {"ORDER_1001.xml", "ACTV_1.xml", "CONT_1.xml"}
+            File.Delete(Dir & "in/" & name)
+        Next
+        Sql("CREATE TRIGGER served BEFORE INSERT ON CRD1 WHEN NEW.City = 'Haifa' BEGIN SELECT RAISE(ABORT, 'Haifa is not served'); END")
+
+        Run().Dispose()
+        Assert.Equal({"Account_C100.xml"}, Names("failed"))
+        Assert.Empty(Sql("SELECT * FROM CRD1"))
+
+        ' The card is there now, without addresses; its update is refused and no address is mapped.
+        File.Delete(Dir & "failed/Account_C100.xml")
+        File.WriteAllText(Dir & "in/Account_C100.xml", File.ReadAllText(Dir & "examples/in/Account_C100.xml").Replace("Acme Ltd", "Acme Group"))
+        File.WriteAllLines(Dir & "sapaccounts.xml", File.ReadAllLines(Dir & "sapaccounts.xml").Where(Function(line) Not line.Contains("<target>Addresses.")))
+        Sql("CREATE TRIGGER renamed BEFORE INSERT ON OCRD WHEN NEW.CardName = 'Acme Group' BEGIN SELECT RAISE(ABORT, 'Name is locked'); END")
+        Run().Dispose()
+
+        Assert.Equal({"Account_C100.xml"}, Names("failed"))
+        Assert.Equal({"C100|Acme Ltd"}, Sql("SELECT CardCode, CardName FROM OCRD"))
+        Assert.Empty(Names("processed"))
+    End Sub
+
+    <Fact>
+    Public Sub SchedulerAddsTheMissingBillToAddressBesideTheShipToOne()
+        LayOut()
+        For Each name In {"ORDER_1001.xml", "ACTV_1.xml", "CONT_1.xml"}
+            File.Delete(Dir & "in/" & name)
+        Next
+        Sql("INSERT INTO OCRD(CardCode, CardName, Free_Text, ShipToDef) VALUES ('C100', 'Acme Ltd', '5001', 'Main'); INSERT INTO CRD1(CardCode, LineNum, AddressName, AddressType) VALUES ('C100', 0, 'Main', " & CInt(TorneVoCOM.BoAddressType.bo_ShipTo) & ")")
+
+        Run().Dispose()
+
+        Assert.Equal({"Pep.Addresses.ShipTo|" & CInt(TorneVoCOM.BoAddressType.bo_ShipTo) & "|Haifa", "Pep.Addresses.BillTo|" & CInt(TorneVoCOM.BoAddressType.bo_BillTo) & "|Haifa"},
+                     Sql("SELECT AddressName, AddressType, City FROM CRD1 ORDER BY LineNum"))
+    End Sub
 End Class
