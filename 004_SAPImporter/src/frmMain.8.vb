@@ -293,9 +293,9 @@ Partial Public Class frmMain
         If sCntctCode = "" Then
             bInsert = True
             WriteInfoLog("inserting contact ....." & vbNewLine)
-            ' The DI collection already holds one line. Add is only called when more than one
-            ' exists, so with exactly one line the fields go into that current line.
-            If card.ContactEmployees.Count > 1 Then
+            ' The current line may be the collection's empty one; Add is only called when it
+            ' already holds a contact (a contact always has a Name), so no contact is overwritten.
+            If card.ContactEmployees.Name <> "" Then
                 card.ContactEmployees.Add()
             End If
         Else
@@ -319,7 +319,7 @@ Partial Public Class frmMain
             If RecordSet.RecordCount = 0 Then
                 bInsert = True
                 WriteInfoLog("inserting contact ....." & vbNewLine)
-                If card.ContactEmployees.Count > 1 Then
+                If card.ContactEmployees.Name <> "" Then
                     card.ContactEmployees.Add()
                 End If
             Else

@@ -197,4 +197,17 @@ Public Class RuleTests
         Assert.Equal({"Pep.Addresses.ShipTo|" & CInt(TorneVoCOM.BoAddressType.bo_ShipTo) & "|Haifa", "Pep.Addresses.BillTo|" & CInt(TorneVoCOM.BoAddressType.bo_BillTo) & "|Haifa"},
                      Sql("SELECT AddressName, AddressType, City FROM CRD1 ORDER BY LineNum"))
     End Sub
+
+    <Fact>
+    Public Sub SchedulerAddsAContactBesideTheAccountsOnlyOne()
+        LayOut()
+        For Each name In {"ORDER_1001.xml", "ACTV_1.xml", "Account_C100.xml"}
+            File.Delete(Dir & "in/" & name)
+        Next
+        Sql("INSERT INTO OCRD(CardCode, CardName) VALUES ('C100', 'Acme Ltd'); INSERT INTO OCPR(CntctCode, CardCode, LineNum, Name) VALUES (1, 'C100', 0, 'Avi Cohen')")
+
+        Run().Dispose()
+
+        Assert.Equal({"1|Avi Cohen", "2|Dana Levi"}, Sql("SELECT CntctCode, Name FROM OCPR ORDER BY CntctCode"))
+    End Sub
 End Class
