@@ -644,8 +644,8 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Stamps sFailedReason on every row of the first table, saves it into the file and sends the
-    ''' error reply. Unless isDeadlockException is set, it then moves the file to the failed folder.
+    ''' Stamps sFailedReason on every row of the first table, if the file read into one, saves it
+    ''' into the file and sends the error reply. Unless isDeadlockException is set, it then moves the file to the failed folder.
     ''' </summary>
     Private Sub HandleFailedFile(ds As DataSet, strFile As String, sType As String)
 
@@ -654,18 +654,21 @@ Partial Public Class frmMain
         col.ColumnName = "ErrorMessage"
         col.DataType = GetType(String)
 
-        If Not ds.Tables(0).Columns.Contains(col.ColumnName) Then
-            ds.Tables(0).Columns.Add(col)
+        ' A file that did not read as a data set has no table: it is moved as it is.
+        If ds.Tables.Count > 0 Then
+            If Not ds.Tables(0).Columns.Contains(col.ColumnName) Then
+                ds.Tables(0).Columns.Add(col)
+            End If
+
+            For Each row As DataRow In ds.Tables(0).Rows
+                row(col.ColumnName) = sFailedReason
+            Next
+
+            ds.AcceptChanges()
+            ' The reason is written into the source file before the move, so the copy in the failed
+            ' folder holds it too.
+            ds.WriteXml(strFile, XmlWriteMode.WriteSchema)
         End If
-
-        For Each row As DataRow In ds.Tables(0).Rows
-            row(col.ColumnName) = sFailedReason
-        Next
-
-        ds.AcceptChanges()
-        ' The reason is written into the source file before the move, so the copy in the failed
-        ' folder holds it too.
-        ds.WriteXml(strFile, XmlWriteMode.WriteSchema)
         WriteInfoLog("Handling failed file: " + strFile)
         SendErrorToServer("", "")
 

@@ -498,12 +498,13 @@ Partial Public Class frmMain
             Dim strRelPath As String = strPath
             Dim strAbsPath As String = AppDomain.CurrentDomain.BaseDirectory
             strAbsPath = strAbsPath.Substring(0, strAbsPath.Length - 1)
-            ' Each pass drops one folder from the base path and strips iCount leading characters.
-            ' With base "C:\app\bin\", "..\out" gives "C:\out".
+            ' Each ".." drops one folder from the base path and "." none; iCount is the length of
+            ' that part, which is stripped with the "\" after it. With base "C:\app\bin\", "..\out"
+            ' gives "C:\app\out" and ".\out" gives "C:\app\bin\out".
             While strRelPath.IndexOf(".") = 0
-                strAbsPath = strAbsPath.Substring(0, strAbsPath.LastIndexOf("\"))
-                iCount = iCount + 1
-                strRelPath = strRelPath.Substring(iCount, strRelPath.Length - iCount)
+                iCount = If(strRelPath.IndexOf("..") = 0, 2, 1)
+                If iCount = 2 Then strAbsPath = strAbsPath.Substring(0, strAbsPath.LastIndexOf("\"))
+                strRelPath = strRelPath.Substring(iCount).TrimStart("\"c)
             End While
             Return strAbsPath & "\" & strRelPath
         End If
@@ -517,13 +518,14 @@ Partial Public Class frmMain
         If Not System.IO.Directory.Exists(GetFilePath(GetSettings("processed", "processed"))) Then
             System.IO.Directory.CreateDirectory(GetFilePath(GetSettings("processed", "processed")))
         End If
-        ' A failed copy is ignored. The source file is deleted afterwards whether or not the copy
-        ' succeeded.
+        ' The copy replaces an earlier archived file of the same name. The source file is deleted
+        ' only once the copy succeeded; a failed copy is logged and the file stays.
         Try
 
-            File.Copy(sFile, GetFilePath(GetSettings("processed", "processed")) & "\" & Path.GetFileName(sFile))
+            File.Copy(sFile, GetFilePath(GetSettings("processed", "processed")) & "\" & Path.GetFileName(sFile), True)
         Catch ex As Exception
-
+            WriteErrorLog(ex.ToString)
+            Exit Sub
         End Try
 
         WriteInfoLog("writing backup file ....." & sFile & vbNewLine)

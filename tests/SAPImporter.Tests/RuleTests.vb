@@ -210,4 +210,29 @@ Public Class RuleTests
 
         Assert.Equal({"1|Avi Cohen", "2|Dana Levi"}, Sql("SELECT CntctCode, Name FROM OCPR ORDER BY CntctCode"))
     End Sub
+
+    <Fact>
+    Public Sub SchedulerArchivesUnderAFolderBesideItOverAnEarlierCopy()
+        OrderAlone()
+        Edit("MainSettings.xml", "<value>\processed</value>", "<value>.\processed</value>")
+        File.WriteAllText(Dir & "processed/ORDER_1001.xml", "<NewDataSet />")
+
+        Run().Dispose()
+
+        Assert.Empty(Names("in"))
+        Assert.Contains("Deliver before noon", File.ReadAllText(Dir & "processed/ORDER_1001.xml"))
+        Assert.Equal({"C100|65"}, Sql("SELECT CardCode, DocTotal FROM ORDR"))
+    End Sub
+
+    <Fact>
+    Public Sub SchedulerMovesAFileThatIsNoXmlToFailedAndGoesOn()
+        OrderAlone()
+        File.WriteAllText(Dir & "in/BROKEN_1.xml", "order 1002: A100 x 2")
+
+        Run().Dispose()
+
+        Assert.Equal({"BROKEN_1.xml"}, Names("failed"))
+        Assert.Equal("order 1002: A100 x 2", File.ReadAllText(Dir & "failed/BROKEN_1.xml"))
+        Assert.Equal({"ORDER_1001.xml"}, Names("processed"))
+    End Sub
 End Class
