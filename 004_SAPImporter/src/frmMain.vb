@@ -74,8 +74,10 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub frmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing the window only hides it and cancels the close, so the app keeps running in the
-        ' tray and can be reopened from the icon.
+        ' Closing the window by the user only hides it and cancels the close, so the app keeps
+        ' running in the tray and can be reopened from the icon. A shutdown, a logoff or a close
+        ' by the program goes through.
+        If e.CloseReason <> CloseReason.UserClosing Then Exit Sub
         e.Cancel = True
         Me.Visible = False
     End Sub

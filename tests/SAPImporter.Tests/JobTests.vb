@@ -168,6 +168,10 @@ Public Class JobTests
             form.Close()
             Assert.False(form.Visible)
             Assert.False(form.IsDisposed)
+            ' A shutdown or logoff is not held up by the tray window.
+            Dim shutdown As New FormClosingEventArgs(CloseReason.WindowsShutDown, False)
+            GetType(Form).GetMethod("OnFormClosing", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {shutdown})
+            Assert.False(shutdown.Cancel)
         End Using
     End Sub
 End Class
