@@ -79,12 +79,12 @@ Partial Public Class frmMain
 
     Private Function GetSource(dt As Data.DataTable, target As String) As String
         Dim source = ""
-        Dim dv = New Data.DataView(dt, "", "source", DataViewRowState.CurrentRows)
-        ' Find searches on the view's sort key, so dvSettings must be sorted by the column that
-        ' holds target.
-        Dim idx = dvSettings.Find(target)
+        Dim dv = New Data.DataView(dt, "", "target", DataViewRowState.CurrentRows)
+        ' Find searches on the view's sort key, so the view of the mapping table is sorted by the
+        ' column that holds target.
+        Dim idx = dv.Find(target)
         If idx > -1 Then
-            source = CType(dvSettings(idx)("value").Replace(vbCrLf, "").Trim, String)
+            source = CType(dv(idx)("source").Replace(vbCrLf, "").Trim, String)
         End If
         Return source
     End Function

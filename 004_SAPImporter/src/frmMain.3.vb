@@ -70,7 +70,7 @@ Partial Public Class frmMain
         End Try
 
         Try
-            card.CompanyRegistrationNumber = tmpXml.SelectNodes("//Account/Prop_GovIssuAddContactsedID").Item(0).InnerText
+            card.CompanyRegistrationNumber = tmpXml.SelectNodes("//Account/Prop_GovIssuedID").Item(0).InnerText
         Catch ex As Exception
 
         End Try
