@@ -395,11 +395,15 @@ Partial Public Class frmMain
                         ' example, 1234 with hash 1876543210 takes "87" (starting at index 1) and
                         ' becomes 1234087. With a negative hash, index 1 skips the minus sign.
                         Dim newNumber = sourceValue & "0" & Guid.NewGuid.GetHashCode().ToString.Substring(1, 2)
-                        WriteInfoLog("Inserting New Number : " & newNumber & vbCrLf)
-                        ' CInt throws if the combined string is not a whole number within Int32
-                        ' range.
-                        Dim docNum = CInt(newNumber)
-                        doc.DocNum = docNum
+                        ' Where the result passes Int32 range (a taken number of eight or more
+                        ' digits, or a large one of seven), the ERP numbers the document itself.
+                        Dim docNum As Integer
+                        If Integer.TryParse(newNumber, docNum) Then
+                            WriteInfoLog("Inserting New Number : " & newNumber & vbCrLf)
+                            doc.DocNum = docNum
+                        Else
+                            doc.HandWritten = BoYesNoEnum.tNO
+                        End If
                     Else
 
                         ' A non-numeric DocNum value makes CInt throw and aborts this header.

@@ -31,6 +31,20 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub OnlineOrderWhoseTakenNumberHasEightDigitsIsNumberedByTheCompany()
+        LayOut()
+        Sql("INSERT INTO OCRD(CardCode, CardName) VALUES ('C100', 'Acme Ltd'); INSERT INTO ORDR(DocEntry, DocNum, CardCode) VALUES (1, 12345678, 'C100')")
+        Edit("pushed/order.xml", "<CardCode>C100", "<DocNum>12345678</DocNum><CardCode>C100", "<header_map_table><source>@*CardCode",
+             "<header_map_table><source>@*DocNum*@</source><target>DocNum</target></header_map_table><header_map_table><source>@*CardCode")
+
+        Run(Pushed("order.xml")).Dispose()
+
+        Assert.Equal({"1|12345678", "2|12345679"}, Sql("SELECT DocEntry, DocNum FROM ORDR ORDER BY DocEntry"))
+        Assert.Equal("OnlineResponse_Success", Reply().Element("Result").Value)
+        Assert.Equal("12345679", Reply().Element("TxnNumber").Value)
+    End Sub
+
+    <Fact>
     Public Sub SchedulerFailedOrderGoesToFailedWithItsReasonAndANotification()
         LayOut()
         For Each name In {"Account_C100.xml", "ACTV_1.xml", "CONT_1.xml"}
