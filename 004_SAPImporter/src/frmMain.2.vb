@@ -123,6 +123,9 @@ Partial Public Class frmMain
                                 HandleFileAfterProcess(sfile.FullName)
 
                             Else
+                                ' AddUpdateAccountFromDs keeps the reason of a failed Add or
+                                ' Update; a later failure, of an address, is read here.
+                                If sFailedReason = "" Then sFailedReason = Company.GetLastErrorDescription
                                 HandleFailedFile(ds, sfile.FullName, "Account")
 
                             End If
@@ -147,6 +150,9 @@ Partial Public Class frmMain
 
                     For Each sfile In directory.GetFiles("*." & strExt)
 
+                        ' Reset per file so one deadlock does not keep later failed files out of
+                        ' the failed folder.
+                        isDeadlockException = False
                         ' IndexOf(...) = 0 is a case-sensitive prefix test; "actv_x.xml" would
                         ' fall through to the order branch.
                         If sfile.Name.IndexOf("ACTV_") = 0 Then
@@ -456,6 +462,7 @@ Partial Public Class frmMain
                             If err = 0 Then
                                 HandleFileAfterProcess(tfile.FullName)
                             Else
+                                If sFailedReason = "" Then sFailedReason = Company.GetLastErrorDescription
                                 HandleFailedFile(OnlineFullDataSet, tfile.FullName, "Account")
                             End If
 
@@ -491,6 +498,11 @@ Partial Public Class frmMain
                                 sFailedReason = Company.GetLastErrorDescription
                                 HandleFailedFile(OnlineFullDataSet, tfile.FullName, "Payment")
                             End If
+                        ' A missing or unknown trn_type imports nothing: it is replied as a failure.
+                        Case Else
+                            err = -1
+                            sFailedReason = "Unknown trn_type: " & webhookObjectType
+                            HandleFailedFile(OnlineFullDataSet, tfile.FullName, "Order")
                     End Select
 
                     WriteInfoLog("Finished processing file: " + tfile.FullName + vbCrLf)
