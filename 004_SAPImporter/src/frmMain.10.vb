@@ -509,14 +509,14 @@ Partial Public Class frmMain
                     If sourceValue <> "" Then
                         doc.Pick = BoYesNoEnum.tYES
                     Else
-                        doc.Pick = BoYesNoEnum.tYES
+                        doc.Pick = BoYesNoEnum.tNO
                     End If
 
                 Case "Rounding"
                     If sourceValue <> "" Then
                         doc.Rounding = BoYesNoEnum.tYES
                     Else
-                        doc.Rounding = BoYesNoEnum.tYES
+                        doc.Rounding = BoYesNoEnum.tNO
                     End If
                 Case "RoundingDiffAmount"
                     If sourceValue <> "" Then
