@@ -77,8 +77,9 @@ Partial Public Class frmMain
             iNewItem = True
         End If
 
-        ' Customer is the default; a mapped CardType row later in the loop can override it.
-        card.CardType = BoCardTypes.cCustomer
+        ' A new account is a customer by default, and an existing one keeps its type; a mapped
+        ' CardType row later in the loop can override either.
+        If iNewItem Then card.CardType = BoCardTypes.cCustomer
 
         For Each ccrow As DataRow In tblMapping.Rows
             Dim Ssource As String = ccrow.Item("source")
@@ -114,7 +115,7 @@ Partial Public Class frmMain
                 Case "CardName"
                     If stgtval <> "" Then card.CardName = stgtval
                 Case "CardType"
-                    Select Case stgtval.ToLower
+                    Select Case LCase(stgtval)
                         Case "customer"
                             card.CardType = BoCardTypes.cCustomer
                         Case "lid"
