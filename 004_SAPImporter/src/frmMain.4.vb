@@ -63,7 +63,7 @@ Partial Public Class frmMain
 
                     ' Matching ignores case. An empty or unrecognised value becomes cn_Other
                     ' rather than an error.
-                    Select Case value.ToLower
+                    Select Case LCase(value)
                         Case "meeting"
                             objActivity.Activity = TorneVoCOM.BoActivities.cn_Meeting
                         Case "note"
@@ -107,7 +107,7 @@ Partial Public Class frmMain
 
                     ' Any value other than "yes" marks the activity open. Closing also stamps
                     ' CloseDate with the current time.
-                    Select Case value.ToLower
+                    Select Case LCase(value)
                         Case "yes"
                             objActivity.Closed = TorneVoCOM.BoYesNoEnum.tYES
                             objActivity.CloseDate = Now
@@ -133,7 +133,7 @@ Partial Public Class frmMain
                 Case "DurationType"
 
                     ' Unrecognised values leave DurationType unchanged.
-                    Select Case value.ToLower
+                    Select Case LCase(value)
                         Case "days"
                             objActivity.DurationType = TorneVoCOM.BoDurations.du_Days
                         Case "hours"
@@ -176,7 +176,7 @@ Partial Public Class frmMain
 
                 Case "Priority"
 
-                    Select Case value.ToLower
+                    Select Case LCase(value)
                         Case "high"
                             objActivity.Priority = TorneVoCOM.BoMsgPriorities.pr_High
                         Case "low"
@@ -207,7 +207,7 @@ Partial Public Class frmMain
                     End If
                 Case "ReminderType"
 
-                    Select Case value.ToLower
+                    Select Case LCase(value)
                         Case "days"
                             objActivity.ReminderType = TorneVoCOM.BoDurations.du_Days
                         Case "hours"

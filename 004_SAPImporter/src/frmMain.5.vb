@@ -106,7 +106,7 @@ Partial Public Class frmMain
             Select Case value
                 Case "Activity"
                     ' Any value not listed, including an empty one, becomes cn_Other.
-                    Select Case targetValue.ToLower
+                    Select Case LCase(targetValue)
                         Case "meeting"
                             oActivity.Activity = TorneVoCOM.BoActivities.cn_Meeting
                         Case "note"
@@ -138,7 +138,7 @@ Partial Public Class frmMain
                     ' Subject is a numeric code, so the mapped value must convert with CInt.
                     If targetValue <> "" Then oActivity.Subject = CInt(targetValue)
                 Case "Closed"
-                    Select Case targetValue.ToLower
+                    Select Case LCase(targetValue)
                         Case "yes"
                             oActivity.Closed = TorneVoCOM.BoYesNoEnum.tYES
                             ' The close date is stamped with the import time. Closing with "no"
@@ -158,7 +158,7 @@ Partial Public Class frmMain
                 Case "DurationType"
                     ' An unmatched value leaves the duration type unchanged. The same holds for
                     ' Priority and ReminderType.
-                    Select Case targetValue.ToLower
+                    Select Case LCase(targetValue)
                         Case "days"
                             oActivity.DurationType = TorneVoCOM.BoDurations.du_Days
                         Case "hours"
@@ -194,7 +194,7 @@ Partial Public Class frmMain
                 Case "Phone"
                     oActivity.Phone = targetValue
                 Case "Priority"
-                    Select Case targetValue.ToLower
+                    Select Case LCase(targetValue)
                         Case "high"
                             oActivity.Priority = TorneVoCOM.BoMsgPriorities.pr_High
                         Case "low"
@@ -213,7 +213,7 @@ Partial Public Class frmMain
                 Case "ReminderPeriod"
                     If targetValue <> "" Then oActivity.ReminderPeriod = CDbl(targetValue)
                 Case "ReminderType"
-                    Select Case targetValue.ToLower
+                    Select Case LCase(targetValue)
                         Case "days"
                             oActivity.ReminderType = TorneVoCOM.BoDurations.du_Days
                         Case "hours"

@@ -358,7 +358,7 @@ Partial Public Class frmMain
                         End If
                     End If
                 Case "Gender"
-                    Select Case value.ToLower
+                    Select Case LCase(value)
                         Case "male" : card.ContactEmployees.Gender = TorneVoCOM.BoGenderTypes.gt_Male
                         Case "female" : card.ContactEmployees.Gender = TorneVoCOM.BoGenderTypes.gt_Female
                     End Select
@@ -437,25 +437,24 @@ Partial Public Class frmMain
         ' Mail failures are logged and never rethrown, so processing continues.
         Try
 
-            Dim mailMessage As New MailMessage(GetSettings("smtp_from", ""), GetSettings("smtp_to", ""), subject, body)
-            Dim smtpclient As New SmtpClient(GetSettings("smtp_server", ""))
-            smtpclient.UseDefaultCredentials = False
-            smtpclient.EnableSsl = IIf(GetSettings("smtp_ssl", "") = "1", True, False)
-            ' The port string is converted implicitly. An empty or non-numeric value throws and is
-            ' only logged.
-            smtpclient.Port = GetSettings("smtp_port", "")
-            ' smtp_user and smtp_pass are stored as Base64 of UTF-8 text. An empty setting decodes
-            ' to an empty string.
-            Dim sUserName As String = System.Text.Encoding.UTF8.GetString(System.Convert.FromBase64String(GetSettings("smtp_user", "")))
-            Dim Spass As String = System.Text.Encoding.UTF8.GetString(System.Convert.FromBase64String(GetSettings("smtp_pass", "")))
-            Dim networkCredential As New System.Net.NetworkCredential(sUserName, Spass)
-            smtpclient.Credentials = networkCredential
-            If strfileName <> "" Then
-                Dim attachment As System.Net.Mail.Attachment = New Attachment(strfileName)
-                mailMessage.Attachments.Add(attachment)
-            End If
-            smtpclient.Send(mailMessage)
-            mailMessage.Dispose()
+            Using mailMessage As New MailMessage(GetSettings("smtp_from", ""), GetSettings("smtp_to", ""), subject, body), smtpclient As New SmtpClient(GetSettings("smtp_server", ""))
+                smtpclient.UseDefaultCredentials = False
+                smtpclient.EnableSsl = IIf(GetSettings("smtp_ssl", "") = "1", True, False)
+                ' The port string is converted implicitly. An empty or non-numeric value throws and is
+                ' only logged.
+                smtpclient.Port = GetSettings("smtp_port", "")
+                ' smtp_user and smtp_pass are stored as Base64 of UTF-8 text. An empty setting decodes
+                ' to an empty string.
+                Dim sUserName As String = System.Text.Encoding.UTF8.GetString(System.Convert.FromBase64String(GetSettings("smtp_user", "")))
+                Dim Spass As String = System.Text.Encoding.UTF8.GetString(System.Convert.FromBase64String(GetSettings("smtp_pass", "")))
+                Dim networkCredential As New System.Net.NetworkCredential(sUserName, Spass)
+                smtpclient.Credentials = networkCredential
+                If strfileName <> "" Then
+                    Dim attachment As System.Net.Mail.Attachment = New Attachment(strfileName)
+                    mailMessage.Attachments.Add(attachment)
+                End If
+                smtpclient.Send(mailMessage)
+            End Using
         Catch ex As Exception
             WriteErrorLog(ex.ToString)
         End Try
