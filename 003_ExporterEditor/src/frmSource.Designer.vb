@@ -223,7 +223,7 @@ Partial Class frmSource
         '
         'frmSource
         '
-        Me.AcceptButton = Me.btnCancel
+        Me.AcceptButton = Me.btnNext
         Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 16.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(580, 388)

@@ -19,7 +19,7 @@ Public Class ProfileTests
     Public Sub AddProfileOfEachFileSourceType()
         Dim main As frmMain = FirstRun("P1", "Items", "Delimited")
         Click(main.btnAddSettings, Wizard("Fixed1", "Items", "Fixed"))
-        Click(main.btnAddSettings, Wizard("Excel1", "Accounts", "Excel"))
+        Click(main.btnAddSettings, Wizard("Excel1", "Accounts", "Excel", enter:=True))
         Click(main.btnAddSettings, Wizard("Gone", "Items", "Fixed", cancel:=True))
 
         Assert.Equal({"P1", "Fixed1", "Excel1"}, main.cmboSettings.Items.Cast(Of String)())

@@ -4,8 +4,8 @@ Imports ExporterEditor
 Public Module Profiles
     Public ReadOnly Dir As String = AppDomain.CurrentDomain.BaseDirectory
 
-    ''' <summary>Answers the wizard's steps: source is SQL, ODBC, Excel, Delimited or Fixed.</summary>
-    Public Function Wizard(ByVal id As String, ByVal objectType As String, ByVal source As String, Optional ByVal cancel As Boolean = False) As Action(Of Form)
+    ''' <summary>Answers the wizard's steps: source is SQL, ODBC, Excel, Delimited or Fixed; enter presses Enter in the ID box instead of clicking Next.</summary>
+    Public Function Wizard(ByVal id As String, ByVal objectType As String, ByVal source As String, Optional ByVal cancel As Boolean = False, Optional ByVal enter As Boolean = False) As Action(Of Form)
         Return Sub(f)
                    If TypeOf f Is frmSource Then
                        Dim src = CType(f, frmSource)
@@ -13,7 +13,7 @@ Public Module Profiles
                        src.cmbObject.SelectedItem = objectType
                        CType(src.GroupBox1.Controls("Radio" & source), RadioButton).Checked = True
                        src.txtSourceFile.Text = id & ".txt"
-                       src.btnNext.PerformClick()
+                       If enter Then src.txtSettingsID.PreProcessMessage(System.Windows.Forms.Message.Create(src.txtSettingsID.Handle, &H100, New IntPtr(System.Windows.Forms.Keys.Enter), IntPtr.Zero)) Else src.btnNext.PerformClick()
                    ElseIf TypeOf f Is frmSourceFixed Then
                        CType(f, frmSourceFixed).txtColIndex.Text = "8,12"
                        If cancel Then CType(f, frmSourceFixed).btnCancel.PerformClick() Else CType(f, frmSourceFixed).btnNext.PerformClick()
