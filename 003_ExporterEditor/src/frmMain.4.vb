@@ -213,7 +213,7 @@ Partial Public Class frmMain
             dt.Rows.Add(newRow)
         End If
         dsMainSettings.AcceptChanges()
-        dtSettings = dsMainSettings.Tables(cmboSettings.SelectedItem.ToString)
+        dtSettings = dt
         dvSettings = New DataView(dtSettings, "", "key", DataViewRowState.CurrentRows)
         ' Changes stay in memory unless bSaveFile is set.
         If bSaveFile Then
@@ -348,7 +348,7 @@ Partial Public Class frmMain
                         ' A table whose only row has an empty first column holds a blank
                         ' placeholder row. That row is dropped before the copied row is added.
                         If dt.Rows.Count = 1 Then
-                            If dt.Rows(0)(0) = "" Then
+                            If dt.Rows(0)(0).ToString() = "" Then
                                 dt.Rows(0).Delete()
                                 dt.AcceptChanges()
                             End If
@@ -362,6 +362,8 @@ Partial Public Class frmMain
                         dt.Rows.Add(newRow)
                     End If
                 Catch ex As Exception
+                    MsgBox(ex.Message)
+                    Return
                 End Try
             Next
             dsCurrent.WriteXml(AppDomain.CurrentDomain.BaseDirectory + curFileSettings + ".xml", XmlWriteMode.WriteSchema)

@@ -25,4 +25,24 @@ Public Class ColumnsTests
         Assert.Equal("Contacts", Keys("MainSettings", "P1")("mappingtype"))
         main.Close()
     End Sub
+
+    <Fact>
+    Public Sub DataTypeIsStoredInASingleMainSettingsTableOfAnotherName()
+        FirstRun("P1", "Items", "Delimited").Close()
+        ' One table serves every profile, whatever its name.
+        Dim ds As New DataSet()
+        ds.ReadXml(Dir & "MainSettings.xml")
+        ds.Tables(0).TableName = "Shared"
+        ds.WriteXml(Dir & "MainSettings.xml", XmlWriteMode.WriteSchema)
+        Dim main As frmMain = Global.ExporterEditor.My.MyProject.Forms.frmMain
+        Assert.True(Until(AddressOf main.Show, Function() main.Visible, Sub(f)
+                                                                          End Sub))
+
+        main.TabControl1.SelectedTab = main.tabChange
+        main.cmboTypes.SelectedItem = "Accounts"
+        Click(main.btnSaveAllSettings, Sub(f) Answer(f, "OK"))
+
+        Assert.Equal("Accounts", Keys("MainSettings", "Shared")("datatype"))
+        main.Close()
+    End Sub
 End Class
