@@ -58,11 +58,13 @@ Partial Public Class frmMain
         Dim retDataTable As New DataTable()
         retDataSet.Tables.Add(retDataTable)
         retDataSet.EnforceConstraints = False
+        Dim connection As IDbConnection = Nothing
         Try
             ' Index 0 runs the query through SqlClient and index 1 through ODBC. Any other index
             ' shows a message and returns an empty table.
             If cmboDbType.SelectedIndex = 0 Then
                 Dim sqlcommand_ As New SqlCommand(sqlCommand, New SqlConnection(connectionString))
+                connection = sqlcommand_.Connection
                 ' The default timeout is 300 seconds. A stored value is converted to an integer on
                 ' assignment, and a non-numeric value throws.
                 sqlcommand_.CommandTimeout = IIf(GetSettings("commandtimeout") = "", 300, GetSettings("commandtimeout"))
@@ -71,6 +73,7 @@ Partial Public Class frmMain
                 sqlcommand_.Connection.Close()
             ElseIf cmboDbType.SelectedIndex = 1 Then
                 Dim odbcCmd As New OdbcCommand(sqlCommand, New OdbcConnection(connectionString))
+                connection = odbcCmd.Connection
                 odbcCmd.CommandTimeout = IIf(GetSettings("commandtimeout") = "", 300, GetSettings("commandtimeout"))
                 odbcCmd.Connection.Open()
                 retDataTable.Load(odbcCmd.ExecuteReader(), LoadOption.OverwriteChanges)
@@ -81,6 +84,8 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If connection IsNot Nothing Then connection.Close()
         End Try
         Return retDataTable
     End Function
@@ -127,9 +132,10 @@ Partial Public Class frmMain
 
 
                     ' A field containing the delimiter or a double quote is wrapped in double
-                    ' quotes. The jump skips the quote check so the field is not wrapped twice.
-                    If sToFill.IndexOf(Chr(CInt(xdelim__))) > -1 Then sToFill = """" + sToFill + """" : GoTo NextCol
-                    If sToFill.IndexOf(Chr(34)) > -1 Then sToFill = """" + sToFill + """"
+                    ' quotes, with its own quotes doubled. The jump skips the quote check so the
+                    ' field is not wrapped twice.
+                    If sToFill.IndexOf(Chr(CInt(xdelim__))) > -1 Then sToFill = """" + sToFill.Replace("""", """""") + """" : GoTo NextCol
+                    If sToFill.IndexOf(Chr(34)) > -1 Then sToFill = """" + sToFill.Replace("""", """""") + """"
 
 NextCol:
 
@@ -144,6 +150,7 @@ NextCol:
                 For Each xItem As Object In row.ItemArray
                     sTmp = sTmp & vbCrLf & xItem.ToString()
                 Next
+                writer.Close()
                 Throw New Exception("exception while writing row" + vbCrLf + sTmp)
             End Try
         Next
@@ -324,7 +331,7 @@ NextCol:
 
         If modMain.isCreateNewSettings Then
             modMain.strSettingID = modMain.strSettingID.Replace(vbLf, "").Replace(vbCr, "").Trim()
-            If modMain.strSettingID = "" Then Exit Sub
+            If modMain.strSettingID = "" Then modMain.isCreateNewSettings = False : Exit Sub
             If modMain.strSettingID <> "" Then
                 If newFile Then
                     ' Builds the schema files/file/name that LoadFilesAndDataSets reads back.

@@ -78,6 +78,19 @@ Public Class SqlTabTests
         main.Close()
     End Sub
 
+    <Fact>
+    Public Sub ExportQuotesFieldsThatHoldTheDelimiterOrAQuote()
+        Dim main As frmMain = FirstRun("Odbc1", "Items", "ODBC")
+        Dim table As New DataTable()
+        table.Columns.Add("code")
+        table.Columns.Add("note")
+        table.Rows.Add("A", "12"" pipe")
+        table.Rows.Add("B", "red, large")
+        main.DataTable2CSV_Change(table, Dir & "export.csv")
+        Assert.Equal({"code,note", "A,""12"""" pipe""", "B,""red, large"""}, File.ReadAllLines(Dir & "export.csv"))
+        main.Close()
+    End Sub
+
     Private Sub Sqlite(ByVal file As String, ParamArray ByVal statements As String())
         Using con As New OdbcConnection("Driver=SQLite3;Database=" & file)
             con.Open()
