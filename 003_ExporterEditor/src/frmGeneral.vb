@@ -56,6 +56,7 @@ Public Class frmGeneral
             ' Listing the directory needs both a login and a readable path, so any response counts
             ' as success.
             Dim response As System.Net.WebResponse = request.GetResponse()
+            response.Close()
 
             MsgBox("Connection is Ok!")
         Catch ex As Exception

@@ -488,7 +488,9 @@ Partial Public Class frmMain
                                        MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
                 If result = Windows.Forms.DialogResult.Yes Then
                     SaveSettings("connection", txtConStr.Text, AppDomain.CurrentDomain.BaseDirectory & "GeneralSettings.xml")
-                    SaveSettings("sql", "1", AppDomain.CurrentDomain.BaseDirectory & "GeneralSettings.xml")
+                    ' The flags follow the connection type chosen above, so only one of them is "1".
+                    SaveSettings("sql", If(cmboDbType.SelectedIndex = 0, "1", ""), AppDomain.CurrentDomain.BaseDirectory & "GeneralSettings.xml")
+                    SaveSettings("odbc", If(cmboDbType.SelectedIndex = 1, "1", ""), AppDomain.CurrentDomain.BaseDirectory & "GeneralSettings.xml")
                 End If
             End If
         Else

@@ -78,10 +78,11 @@ Public Class frmSource
 
     Private Sub btnOpenFile_Click(sender As Object, e As EventArgs) Handles btnOpenFile.Click
         OpenFileDialog1.Multiselect = False
-        ' The filter is set only for Excel. For text sources the dialog keeps whatever filter it
-        ' last had.
+        ' Excel files are filtered; any other source shows all files.
         If RadioExcel.Checked Then
             OpenFileDialog1.Filter = "Excel files (*.xls or .xlsx)|*.xls;*.xlsx"
+        Else
+            OpenFileDialog1.Filter = ""
         End If
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.ValidateNames = False
