@@ -123,9 +123,6 @@ Partial Public Class frmMain
                                 HandleFileAfterProcess(sfile.FullName)
 
                             Else
-                                ' AddUpdateAccountFromDs keeps the reason of a failed Add or
-                                ' Update; a later failure, of an address, is read here.
-                                If sFailedReason = "" Then sFailedReason = Company.GetLastErrorDescription
                                 HandleFailedFile(ds, sfile.FullName, "Account")
 
                             End If
@@ -462,7 +459,6 @@ Partial Public Class frmMain
                             If err = 0 Then
                                 HandleFileAfterProcess(tfile.FullName)
                             Else
-                                If sFailedReason = "" Then sFailedReason = Company.GetLastErrorDescription
                                 HandleFailedFile(OnlineFullDataSet, tfile.FullName, "Account")
                             End If
 

@@ -357,6 +357,8 @@ Partial Public Class frmMain
                 If k = 0 Then k = UpdateCardAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
             End If
         End If
+        ' A failed address step leaves its reason where Add or Update left none.
+        If k <> 0 And sFailedReason = "" Then sFailedReason = Company.GetLastErrorDescription
 
         ' Contacts are processed only when the file carries contact IDs and the setting is exactly
         ' "1".
