@@ -39,6 +39,14 @@ Public Module Importer
         Sql("INSERT INTO OITM(ItemCode, ItemName) VALUES ('A100', 'Widget'), ('B200', 'Gadget')")
     End Sub
 
+    ''' <summary>LayOut with only the input file kept in \in.</summary>
+    Public Sub LayOut(ByVal kept As String)
+        LayOut()
+        For Each file In Directory.GetFiles(Dir & "in")
+            If Path.GetFileName(file) <> kept Then IO.File.Delete(file)
+        Next
+    End Sub
+
     ''' <summary>Replaces each find with its replace in a file of the program's folder.</summary>
     Public Sub Edit(ByVal file As String, ByVal ParamArray findReplace As String())
         Dim text As String = IO.File.ReadAllText(Dir & file)

@@ -46,10 +46,7 @@ Public Class RuleTests
 
     <Fact>
     Public Sub SchedulerFailedOrderGoesToFailedWithItsReasonAndANotification()
-        LayOut()
-        For Each name In {"Account_C100.xml", "ACTV_1.xml", "CONT_1.xml"}
-            File.Delete(Dir & "in/" & name)
-        Next
+        LayOut("ORDER_1001.xml")
 
         Run().Dispose()
 
@@ -110,10 +107,7 @@ Public Class RuleTests
 
     ''' <summary>The files of \in but the order, printing off, and the partner C100 in the company.</summary>
     Private Sub OrderAlone()
-        LayOut()
-        For Each name In {"Account_C100.xml", "ACTV_1.xml", "CONT_1.xml"}
-            File.Delete(Dir & "in/" & name)
-        Next
+        LayOut("ORDER_1001.xml")
         Edit("MainSettings.xml", "<key>print</key><value>1</value>", "<key>print</key><value>0</value>")
         Sql("INSERT INTO OCRD(CardCode, CardName) VALUES ('C100', 'Acme Ltd')")
     End Sub
@@ -176,10 +170,7 @@ Public Class RuleTests
 
     <Fact>
     Public Sub SchedulerAccountGoesToFailedWhenTheCompanyRefusesItsAddressOrItsUpdate()
-        LayOut()
-        For Each name In {"ORDER_1001.xml", "ACTV_1.xml", "CONT_1.xml"}
-            File.Delete(Dir & "in/" & name)
-        Next
+        LayOut("Account_C100.xml")
         Sql("CREATE TRIGGER served BEFORE INSERT ON CRD1 WHEN NEW.City = 'Haifa' BEGIN SELECT RAISE(ABORT, 'Haifa is not served'); END")
 
         Run().Dispose()
@@ -200,10 +191,7 @@ Public Class RuleTests
 
     <Fact>
     Public Sub SchedulerAddsTheMissingBillToAddressBesideTheShipToOne()
-        LayOut()
-        For Each name In {"ORDER_1001.xml", "ACTV_1.xml", "CONT_1.xml"}
-            File.Delete(Dir & "in/" & name)
-        Next
+        LayOut("Account_C100.xml")
         Sql("INSERT INTO OCRD(CardCode, CardName, Free_Text, ShipToDef) VALUES ('C100', 'Acme Ltd', '5001', 'Main'); INSERT INTO CRD1(CardCode, LineNum, AddressName, AddressType) VALUES ('C100', 0, 'Main', " & CInt(TorneVoCOM.BoAddressType.bo_ShipTo) & ")")
 
         Run().Dispose()
@@ -214,10 +202,7 @@ Public Class RuleTests
 
     <Fact>
     Public Sub SchedulerAddsAContactBesideTheAccountsOnlyOne()
-        LayOut()
-        For Each name In {"ORDER_1001.xml", "ACTV_1.xml", "Account_C100.xml"}
-            File.Delete(Dir & "in/" & name)
-        Next
+        LayOut("CONT_1.xml")
         Sql("INSERT INTO OCRD(CardCode, CardName) VALUES ('C100', 'Acme Ltd'); INSERT INTO OCPR(CntctCode, CardCode, LineNum, Name) VALUES (1, 'C100', 0, 'Avi Cohen')")
 
         Run().Dispose()

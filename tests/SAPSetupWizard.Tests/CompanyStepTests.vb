@@ -58,13 +58,14 @@ Public Class CompanyStepTests
     Public Sub FailedConnectIsShownAndTheStepStays()
         Dim company As frmMain_2_1 = Open("NOSUCHCOMPANY")
         Dim saves As Integer = Requests("/SaveSettings").Count
-        Dim general As String = If(File.Exists(home & "GeneralSettings.xml"), File.ReadAllText(home & "GeneralSettings.xml"), "")
+        Dim general As Func(Of String) = Function() If(File.Exists(home & "GeneralSettings.xml"), File.ReadAllText(home & "GeneralSettings.xml"), "")
+        Dim generalBefore As String = general()
         Dim shown As String = SqlServerStepTests.NextStep(company.btnNext, Steps.frmMain_3)
         Assert.StartsWith("Problem with connection to SAP. error code=-1" & vbNewLine, shown)
         Assert.True(company.Visible)
         Assert.False(Steps.frmMain_3.Visible)
         Assert.Equal(saves, Requests("/SaveSettings").Count)
-        Assert.Equal(general, If(File.Exists(home & "GeneralSettings.xml"), File.ReadAllText(home & "GeneralSettings.xml"), ""))
+        Assert.Equal(generalBefore, general())
     End Sub
 
     ''' <summary>A company whose licence server SBO-COMMON does not name: Next shows why and stays.</summary>
