@@ -20,7 +20,7 @@ Public Class frmMain_2_1
             Application.Exit()
         End If
     End Sub
-    Private Sub frmMain_2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmMain_2_1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If ConfirmMessage() = True Then
             isExitConfirmed = True
         Else
@@ -183,7 +183,7 @@ Public Class frmMain_2_1
         btnNext.Enabled = True
         cmboSapComp.Enabled = True
     End Sub
-    Private Sub frmMain_2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_2_1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         WriteWizardLog("started 3rd form")
     End Sub
 
