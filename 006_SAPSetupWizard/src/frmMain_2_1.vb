@@ -63,7 +63,6 @@ Public Class frmMain_2_1
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, _
                                                   ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim sboComp As TorneVoCOM.Company
-        Dim ordr As TorneVoCOM.Documents
         Try
             Dim settingsDict As Generic.Dictionary(Of String, String)
             Dim cloudRes As PostResult
@@ -108,7 +107,6 @@ Public Class frmMain_2_1
                 Catch ex As Exception
 
                 End Try
-                If Not ordr Is Nothing Then Runtime.InteropServices.Marshal.ReleaseComObject(ordr)
                 GC.Collect()
             End Try
             ' A failed connect saves nothing, so the last good settings stay.

@@ -4,11 +4,6 @@ Public Class frmMain_3
 
     Public strResult As String
 
-    Dim isApprovedRead As Boolean
-    Dim isApprovedWrite As Boolean
-
-    Private Property BackgroundWorker2 As Object
-
     Private Sub frmMain_3_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
         ' The flag set in FormClosing decides whether closing this form also ends the application.
