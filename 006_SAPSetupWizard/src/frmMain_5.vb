@@ -31,18 +31,11 @@ Public Class frmMain_5
         ' Only this form closes: the hidden steps keep the message loop running until
         ' RunWorkerCompleted ends the program after the upload.
         Me.Close()
-
-        Try
-
-        Catch ex As Exception
-
-        End Try
     End Sub
 
     Private Sub lnkZendesk_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkZendesk.LinkClicked
         Try
-            Dim l As String = GetFilePath(ConfigurationSettings.AppSettings("PDF_Link"))
-            System.Diagnostics.Process.Start(l)
+            System.Diagnostics.Process.Start(GetFilePath(ConfigurationSettings.AppSettings("PDF_Link")))
         Catch ex As Exception
         End Try
     End Sub
