@@ -17,11 +17,11 @@ Public Class frmMain_5
         isExitConfirmed = True
         If chkOpenBO.Checked Then
             WriteWizardLog("opening back office...")
-            Dim settings = GetSettings("apiuser", (System.AppDomain.CurrentDomain.BaseDirectory + "GeneralSettings.xml"))
+            Dim sValue = GetSettings("apiuser", (System.AppDomain.CurrentDomain.BaseDirectory + "GeneralSettings.xml"))
             ' Base64 of the UTF-8 bytes, e.g. "abc" becomes "YWJj".
-            Dim apiuser As String = System.Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(settings))
-            settings = GetSettings("apipass", (System.AppDomain.CurrentDomain.BaseDirectory + "GeneralSettings.xml"))
-            Dim apipass As String = System.Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(settings))
+            Dim apiuser As String = System.Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(sValue))
+            sValue = GetSettings("apipass", (System.AppDomain.CurrentDomain.BaseDirectory + "GeneralSettings.xml"))
+            Dim apipass As String = System.Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(sValue))
             ' Only the masked form of the link is logged, so the encoded credentials stay out of
             ' the debug log.
             WriteDebugLog(Web.HttpUtility.UrlPathEncode(ConfigurationSettings.AppSettings("JalnoNorBO_Link") + "?a=***&b=***&StartPage=FilterManager"))
