@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json.Linq
 
 ''' <summary>
-''' Job 3, the company step (frmMain_2_1): the company list from SBO-COMMON on the SQL Server
+''' The company step (frmMain_2_1): the company list from SBO-COMMON on the SQL Server
 ''' stand-in, and Connect through the TorneVoCOM stand-in, which serves the same data folder.
 ''' </summary>
 Public Class CompanyStepTests

@@ -1,6 +1,6 @@
 Imports Newtonsoft.Json.Linq
 
-''' <summary>Job 4: the document type and status (frmMain_3) go to the cloud from frmMain_3_1.</summary>
+''' <summary>The document type and status (frmMain_3) go to the cloud from frmMain_3_1.</summary>
 Public Class DocumentTypeTests
     Inherits WizardTest
 

@@ -1,4 +1,4 @@
-''' <summary>Job 5, the last step (frmMain_5): Finish uploads the step log, then the program ends.</summary>
+''' <summary>The last step (frmMain_5): Finish uploads the step log, then the program ends.</summary>
 Public Class FinishTests
     Inherits WizardTest
 

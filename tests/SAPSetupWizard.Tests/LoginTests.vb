@@ -1,4 +1,4 @@
-''' <summary>Job 1, the login step (frmMain_1): the licence check always refuses through the web API stand-in.</summary>
+''' <summary>The login step (frmMain_1): the licence check always refuses through the web API stand-in.</summary>
 Public Class LoginTests
     Inherits WizardTest
 

@@ -1,6 +1,6 @@
 Imports Newtonsoft.Json.Linq
 
-''' <summary>Job 2, the SQL Server connection step (frmMain_2), against the SQL Server stand-in.</summary>
+''' <summary>The SQL Server connection step (frmMain_2), against the SQL Server stand-in.</summary>
 Public Class SqlServerStepTests
     Inherits WizardTest
 
