@@ -30,7 +30,7 @@ namespace SQLCloudPlugin
             xsSubmit.Serialize(sww, RemoteResponse);
             string response = sww.ToString();
             File.WriteAllText(AppDomain.CurrentDomain.BaseDirectory + "result.xml", response);
-            string strResponse = SendXML(settingObj.GetSettingsFromDbOrConfig("signalr_response_url", "", false), response, "POST");
+            SendXML(settingObj.GetSettingsFromDbOrConfig("signalr_response_url", "", false), response, "POST");
             Common.log.Debug("ended CommitRemoteTransaction");
         }
 
@@ -42,8 +42,6 @@ namespace SQLCloudPlugin
             Common.log.Debug("ended CommitRemoteTransaction");
             return RemoteResponse;
         }
-        private bool RunFromOnline = false;
-
         DataSet OnlineFullDataSet = new DataSet();
 
 
@@ -55,7 +53,6 @@ namespace SQLCloudPlugin
         private void InitRemoteSetteings(string Base64SettingFilePath)
         {
             Common.log.Debug("entered InitRemoteSettings");
-            RunFromOnline = true;
             byte[] data = System.Convert.FromBase64String(Base64SettingFilePath);
             CurrentOnlineFile = System.Text.Encoding.UTF8.GetString(data);
             Common.log.Debug(CurrentOnlineFile);
@@ -180,7 +177,6 @@ namespace SQLCloudPlugin
             WriteDebugLog("================================");
             WriteDebugLog("DataSet XML :");
             WriteDebugLog(System.Web.HttpUtility.HtmlEncode(tableWriter.ToString()));
-            string strTransactionID ="Transaction ID: " + ZendanorID; 
             settingObj = new GPCommon.MainSettings(SettingTable, true, "");
             TransactionResponse _Response = new TransactionResponse();
             SqlConnection conn = null;
@@ -341,11 +337,8 @@ namespace SQLCloudPlugin
                 conn = settingObj.GetSettingsFromDbOrConfig("sql_connection", "", false);
             DataSet ds = new DataSet();
             DataTable dt = new DataTable();
-            DataTable dataOut = new DataTable();
-            ds.Tables.Add(dataOut);
             ds.Tables.Add(dt);
             ds.EnforceConstraints = false;
-            System.Data.DataView dv = null;
             if (SQLTable.Rows[0]["client_type"].ToString() == "SQL")
             {
                 SqlCommand tablesCmd = new SqlCommand(sqlCommand, new SqlConnection(conn));
@@ -397,9 +390,7 @@ namespace SQLCloudPlugin
         {
           DataTable dt = new DataTable();
           strCols = strCols.Replace(" ", "");
-          char[] delimiter = new char[1];
-          delimiter[0] = ',';
-          string[] columns = strCols.Split(delimiter);
+          string[] columns = strCols.Split(',');
           DataColumn dc;
 
 
