@@ -10,7 +10,7 @@ namespace TorneVoCOM
 	[global::System.Runtime.InteropServices.ComImportAttribute()]
 	[global::System.Runtime.InteropServices.GuidAttribute("BBC625E2-17DA-4434-83D6-56FE0401D9A6")]
 	[global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
-	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(2)))]
+	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
 	public class AlternateCatNumClass : IAlternateCatNum, AlternateCatNum
 	{
 		

@@ -9,7 +9,7 @@ namespace TorneVoCOM
 	[global::System.Runtime.InteropServices.ComImportAttribute()]
 	[global::System.Runtime.InteropServices.GuidAttribute("35CF9AB5-A66B-46EC-805A-E5192414BD4A")]
 	[global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
-	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(2)))]
+	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
 	public class AlternativeItemClass : IAlternativeItem, AlternativeItem
 	{
 		

@@ -10,17 +10,17 @@ namespace TorneVoCOM
 	[global::System.Reflection.DefaultMemberAttribute("Item")]
 	[global::System.Runtime.InteropServices.GuidAttribute("FFDDAD10-AEC3-4717-B909-2C409EA9859E")]
 	[global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
-	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(2)))]
+	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
 	public class AlternativeItemsClass : IAlternativeItems, AlternativeItems, global::System.Collections.IEnumerable
 	{
 		
 		/// <summary>
 		/// DispId -4 is the standard COM new-enum slot; the custom marshaler turns the returned
-		/// IEnumVARIANT into a managed IEnumerator, and TypeLibFunc 1 hides it from type-library
+		/// IEnumVARIANT into a managed IEnumerator, and FRestricted hides it from type-library
 		/// browsers.
 		/// </summary>
 		[global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-		[global::System.Runtime.InteropServices.TypeLibFuncAttribute(((short)(1)))]
+		[global::System.Runtime.InteropServices.TypeLibFuncAttribute(global::System.Runtime.InteropServices.TypeLibFuncFlags.FRestricted)]
 		[global::System.Runtime.InteropServices.DispIdAttribute(-4)]
 		[return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, " +
 			"CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50" +

@@ -9,7 +9,7 @@ namespace TorneVoCOM
 	[global::System.Runtime.InteropServices.ComImportAttribute()]
 	[global::System.Runtime.InteropServices.GuidAttribute("1CFBF8AA-ED92-4452-9DBE-4E8BCA68731C")]
 	[global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
-	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(2)))]
+	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
 	public class AlternativeItemsServiceClass : IAlternativeItemsService, AlternativeItemsService
 	{
 		

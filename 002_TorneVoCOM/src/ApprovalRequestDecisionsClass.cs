@@ -10,16 +10,16 @@ namespace TorneVoCOM
 	[global::System.Reflection.DefaultMemberAttribute("Item")]
 	[global::System.Runtime.InteropServices.GuidAttribute("75456D78-4FF2-4EA1-9B08-72A9DB488B73")]
 	[global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
-	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(2)))]
+	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
 	public class ApprovalRequestDecisionsClass : IApprovalRequestDecisions, ApprovalRequestDecisions, global::System.Collections.IEnumerable
 	{
 		
 		/// <summary>
 		/// DispId -4 is the COM new-enum slot; the custom marshaler adapts IEnumVARIANT to
-		/// IEnumerator, and TypeLibFunc 1 marks the member as hidden.
+		/// IEnumerator, and FRestricted marks the member as hidden.
 		/// </summary>
 		[global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-		[global::System.Runtime.InteropServices.TypeLibFuncAttribute(((short)(1)))]
+		[global::System.Runtime.InteropServices.TypeLibFuncAttribute(global::System.Runtime.InteropServices.TypeLibFuncFlags.FRestricted)]
 		[global::System.Runtime.InteropServices.DispIdAttribute(-4)]
 		[return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, " +
 			"CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50" +

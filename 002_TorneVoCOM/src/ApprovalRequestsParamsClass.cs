@@ -10,7 +10,7 @@ namespace TorneVoCOM
 	[global::System.Reflection.DefaultMemberAttribute("Item")]
 	[global::System.Runtime.InteropServices.GuidAttribute("5AE5A724-C0E9-4866-ACFC-600948833CF6")]
 	[global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
-	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(2)))]
+	[global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
 	public class ApprovalRequestsParamsClass : IApprovalRequestsParams, ApprovalRequestsParams, global::System.Collections.IEnumerable
 	{
 		
@@ -19,7 +19,7 @@ namespace TorneVoCOM
 		/// IEnumerator.
 		/// </summary>
 		[global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
-		[global::System.Runtime.InteropServices.TypeLibFuncAttribute(((short)(1)))]
+		[global::System.Runtime.InteropServices.TypeLibFuncAttribute(global::System.Runtime.InteropServices.TypeLibFuncFlags.FRestricted)]
 		[global::System.Runtime.InteropServices.DispIdAttribute(-4)]
 		[return: global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, " +
 			"CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50" +
