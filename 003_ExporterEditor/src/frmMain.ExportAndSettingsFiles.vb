@@ -63,14 +63,14 @@ Partial Public Class frmMain
             ' Index 0 runs the query through SqlClient and index 1 through ODBC. Any other index
             ' shows a message and returns an empty table.
             If cmboDbType.SelectedIndex = 0 Then
-                Dim sqlcommand_ As New SqlCommand(sqlCommand, New SqlConnection(connectionString))
-                connection = sqlcommand_.Connection
+                Dim sqlCmd As New SqlCommand(sqlCommand, New SqlConnection(connectionString))
+                connection = sqlCmd.Connection
                 ' The default timeout is 300 seconds. A stored value is converted to an integer on
                 ' assignment, and a non-numeric value throws.
-                sqlcommand_.CommandTimeout = IIf(GetSettings("commandtimeout") = "", 300, GetSettings("commandtimeout"))
-                sqlcommand_.Connection.Open()
-                retDataTable.Load(sqlcommand_.ExecuteReader())
-                sqlcommand_.Connection.Close()
+                sqlCmd.CommandTimeout = IIf(GetSettings("commandtimeout") = "", 300, GetSettings("commandtimeout"))
+                sqlCmd.Connection.Open()
+                retDataTable.Load(sqlCmd.ExecuteReader())
+                sqlCmd.Connection.Close()
             ElseIf cmboDbType.SelectedIndex = 1 Then
                 Dim odbcCmd As New OdbcCommand(sqlCommand, New OdbcConnection(connectionString))
                 connection = odbcCmd.Connection
@@ -93,7 +93,7 @@ Partial Public Class frmMain
     Function DataTable2CSV_Change(ByVal table As DataTable, ByVal filename As String) As String
         ' "delim" holds a character code, not the character itself. For example, 9 is a tab and 44
         ' is a comma.
-        Dim xdelim__ As String = IIf(GetSettings("delim") = "", "9", GetSettings("delim"))
+        Dim delimCode As String = IIf(GetSettings("delim") = "", "9", GetSettings("delim"))
 
         Dim writer As StreamWriter
 
@@ -110,7 +110,7 @@ Partial Public Class frmMain
         For Each col As DataColumn In table.Columns
 
             builder.Append(sep).Append(col.ColumnName)
-            sep = Chr(CInt(xdelim__))
+            sep = Chr(CInt(delimCode))
         Next
         writer.WriteLine(builder.ToString())
         ' output Rows
@@ -134,13 +134,13 @@ Partial Public Class frmMain
                     ' A field containing the delimiter or a double quote is wrapped in double
                     ' quotes, with its own quotes doubled. The jump skips the quote check so the
                     ' field is not wrapped twice.
-                    If sToFill.IndexOf(Chr(CInt(xdelim__))) > -1 Then sToFill = """" + sToFill.Replace("""", """""") + """" : GoTo NextCol
+                    If sToFill.IndexOf(Chr(CInt(delimCode))) > -1 Then sToFill = """" + sToFill.Replace("""", """""") + """" : GoTo NextCol
                     If sToFill.IndexOf(Chr(34)) > -1 Then sToFill = """" + sToFill.Replace("""", """""") + """"
 
 NextCol:
 
                     builder.Append(sep).Append(sToFill)
-                    sep = Chr(CInt(xdelim__))
+                    sep = Chr(CInt(delimCode))
                 Next
                 writer.WriteLine(builder.ToString())
 
@@ -430,11 +430,11 @@ NextCol:
 
         End If
     End Sub
-    Private Sub AddNewTableToDs(ByVal tempds As DataSet, ByVal st As String, ByVal filename As String)
+    Private Sub AddNewTableToDs(ByVal tempds As DataSet, ByVal profileName As String, ByVal filename As String)
         ' Copy followed by Clear keeps the columns but drops the rows.
         Dim newT As DataTable = tempds.Tables(0).Copy
         newT.Clear()
-        newT.TableName = st
+        newT.TableName = profileName
         ' A MainSettings dataset gets the full key list. Any other dataset gets a single row of
         ' empty strings.
         If tempds.DataSetName = "MainSettings" Then

@@ -26,7 +26,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub frmMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Me.Text += "   Version: " + My.Application.Info.Version.ToString
         ' File names are initialised before the files and datasets that use them are loaded.
         InitFileNames()

@@ -116,25 +116,25 @@ Partial Public Class frmMain
         Dim result As DialogResult = OpenFileDialog1.ShowDialog
         If result = Windows.Forms.DialogResult.OK Then
             sFile = OpenFileDialog1.FileName
-            x.SetDataSource(sFile)
+            parser.SetDataSource(sFile)
             ' Chr turns the typed number into a character code, so the box must hold a code, not
             ' the character itself. For example, "59" gives ';'. Text that is not a number cannot
             ' be converted.
-            x.ColumnDelimiter = Chr(TextBox1.Text)
-            x.TrimResults = True
+            parser.ColumnDelimiter = Chr(TextBox1.Text)
+            parser.TrimResults = True
             ' CheckState is converted to Boolean, so both Checked and Indeterminate mean the first
             ' row is a header.
-            x.FirstRowHasHeader = ChkHeaders.CheckState
+            parser.FirstRowHasHeader = ChkHeaders.CheckState
             ' Only the first 100 rows are read. The table is used for its column names and for the
             ' preview, not for export.
-            x.MaxRows = 100
+            parser.MaxRows = 100
             ' On the first pick, the text column "old" is replaced by a combo column bound to the
             ' same "old" property. After that the grid no longer has a column to remove, so later
             ' picks only refresh the combo's items.
             If cmb Is Nothing Then
                 cmb = New DataGridViewComboBoxColumn
                 cmb.HeaderText = "old"
-                dtChanger = x.GetDataTable
+                dtChanger = parser.GetDataTable
                 cmb.DataPropertyName = "old"
                 For Each c As DataColumn In dtChanger.Columns
                     cmb.Items.Add(c.ColumnName)
@@ -146,7 +146,7 @@ Partial Public Class frmMain
             Else
                 ' This table only refills the combo list. dtChanger keeps the table read on the
                 ' first pick, and that is what Preview shows.
-                Dim dtTemp As DataTable = x.GetDataTable
+                Dim dtTemp As DataTable = parser.GetDataTable
                 cmb.Items.Clear()
                 For Each c As DataColumn In dtTemp.Columns
                     cmb.Items.Add(c.ColumnName)

@@ -50,7 +50,7 @@ Partial Public Class frmMain
     Private sCurrentFile As String
     Public dsFileSettings As DataSet = New DataSet
     Public colDataset As Hashtable = New Hashtable
-    Dim x As GenericParserAdapter = New GenericParserAdapter
+    Dim parser As GenericParserAdapter = New GenericParserAdapter
 
     Private cmb As DataGridViewComboBoxColumn
     Private cmbApiFields As DataGridViewComboBoxColumn
