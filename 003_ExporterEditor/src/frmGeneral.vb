@@ -36,9 +36,7 @@ Public Class frmGeneral
 
     Private Sub btnTestCon_Click(sender As Object, e As EventArgs) Handles btnTestCon.Click
 
-        Dim ftpPath As String = GetGeneralValue("ftp")
-
-        Dim request As System.Net.FtpWebRequest = System.Net.WebRequest.Create(ftpPath)
+        Dim request As System.Net.FtpWebRequest = System.Net.WebRequest.Create(GetGeneralValue("ftp"))
 
         request.Credentials = New System.Net.NetworkCredential(GetGeneralValue("user"), GetGeneralValue("pass"))
         request.Method = System.Net.WebRequestMethods.Ftp.ListDirectory

@@ -43,10 +43,8 @@ Partial Public Class frmMain
             frm.dgPreview.AllowUserToDeleteRows = False
             frm.dgPreview.AllowUserToAddRows = False
 
-            Dim dt2 As DataTable = GetDataTable(sSql, sConnection)
-
             ' bind data grid view to data table
-            frm.dgPreview.DataSource = dt2
+            frm.dgPreview.DataSource = GetDataTable(sSql, sConnection)
             frm.Show()
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -274,8 +272,7 @@ NextCol:
             While Not modMain.isCreateNewSettings
                 CreateNewSettingfile(True)
                 If Not modMain.isCreateNewSettings Then
-                    Dim dlgResponse As MsgBoxResult = MsgBox("Do you want to exit?", MsgBoxStyle.YesNo)
-                    If dlgResponse = MsgBoxResult.Yes Then End
+                    If MsgBox("Do you want to exit?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then End
                 End If
             End While
             ' cmboDbType's index 0 is SQL Server and index 1 is ODBC.
@@ -370,9 +367,8 @@ NextCol:
 
             Else
                 For Each s As String In colDataset.Keys
-                    Dim tempds As DataSet = colDataset.Item(s)
                     ' For an added profile, each dataset gets a new table named after it.
-                    AddNewTableToDs(tempds, modMain.strSettingID, s)
+                    AddNewTableToDs(colDataset.Item(s), modMain.strSettingID, s)
                 Next
 
                 cmboSettings.SelectedIndex = cmboSettings.FindStringExact(modMain.strSettingID)
@@ -411,7 +407,7 @@ NextCol:
                 Case SourceType.SQL
                     UpdateMainSettings("sql", "1", True)
                     UpdateMainSettings("odbc", "", True)
-                    Dim sT As String = GetSettings("odbc")
+                    GetSettings("odbc")
                     TabControl1.SelectedTab = tabSQL
 
 

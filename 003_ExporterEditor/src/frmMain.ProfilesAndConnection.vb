@@ -6,8 +6,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     Private Sub btnChangeName_Click(sender As Object, e As EventArgs) Handles btnChangeName.Click
         Dim newname = InputBox("Please type in file settings name", "Settings name")
         If newname <> "" Then
@@ -43,8 +41,7 @@ Partial Public Class frmMain
             MsgBox("Cannot delete this settings. There should be at least one settings. ")
             Return
         End If
-        Dim response = MsgBox("Are you sure you want to delete this settings?", MsgBoxStyle.YesNo, "Delete settings")
-        If response = MsgBoxResult.Yes Then 'User chose Yes. 
+        If MsgBox("Are you sure you want to delete this settings?", MsgBoxStyle.YesNo, "Delete settings") = MsgBoxResult.Yes Then 'User chose Yes. 
             For Each sKey As String In colDataset.Keys
                 Dim ds = CType(colDataset(sKey), DataSet)
                 ' Datasets without this profile are still saved.
@@ -66,8 +63,7 @@ Partial Public Class frmMain
 
     Private Sub SaveAllSettings()
         For Each sKey As String In colDataset.Keys
-            Dim ds = CType(colDataset(sKey), DataSet)
-            SaveDataSet(ds, sKey, False)
+            SaveDataSet(CType(colDataset(sKey), DataSet), sKey, False)
         Next
     End Sub
 
@@ -223,7 +219,6 @@ Partial Public Class frmMain
 
 
     Public Sub SaveSettings(ByVal sKey As String, sValue As String, strPath As String)
-        Dim strSql As String = ""
         strPath = GetFilePath(strPath)
         If IO.File.Exists(strPath) Then
             Dim dsMain = New DataSet
@@ -272,8 +267,7 @@ Partial Public Class frmMain
     End Function
 
     Private Sub btnRun_Click(sender As Object, e As EventArgs) Handles btnRun.Click
-        Dim response = MsgBox("Save all changes and Run Exporter?", MsgBoxStyle.YesNo)
-        If response = MsgBoxResult.Yes Then
+        If MsgBox("Save all changes and Run Exporter?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             ' Everything is saved before the exporter starts, so it reads the current settings.
             SaveAllSettings()
             MsgBox("Saved All Settings Successfully!")
@@ -318,8 +312,7 @@ Partial Public Class frmMain
 
 
     Private Sub ApplyAll()
-        Dim response = MsgBox("Are you sure you want to apply this value to all setting files?", MsgBoxStyle.YesNo, "Apply settings")
-        If response = MsgBoxResult.Yes Then 'User chose Yes.
+        If MsgBox("Are you sure you want to apply this value to all setting files?", MsgBoxStyle.YesNo, "Apply settings") = MsgBoxResult.Yes Then 'User chose Yes.
             Dim dgRow As DataGridViewRow = dgCurrent.CurrentRow
             Dim dataRowView As DataRowView = dgRow.DataBoundItem
             Dim dataRow As DataRow = dataRowView.Row
@@ -487,8 +480,6 @@ Partial Public Class frmMain
             ' button stays hidden.
             If sCmdArgs.Length = 1 And IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory + "ClientIdentitySettings.xml") Then
                 btnClients.Visible = False
-            ElseIf sCmdArgs.Length > 1 Then
-                Dim args = sCmdArgs(1).Split(","c)
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)

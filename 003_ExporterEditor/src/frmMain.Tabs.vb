@@ -14,8 +14,7 @@ Partial Public Class frmMain
             ' With no file present, a one-row key/value template gives the table its columns. Row
             ' 0 is reused for "ftp", and every other key is appended.
             Dim sContent As String = "<?xml version='1.0' encoding='utf-8' ?><GeneralSettings><row><key></key><value></value></row></GeneralSettings>"
-            Dim reader As New IO.StringReader(sContent)
-            dsGeneral.ReadXml(reader)
+            dsGeneral.ReadXml(New IO.StringReader(sContent))
             Dim dtGeneral As DataTable = dsGeneral.Tables(0)
             With dtGeneral
                 .Rows(0)("key") = "ftp"
@@ -113,8 +112,7 @@ Partial Public Class frmMain
             TextBox1.Focus()
             Exit Sub
         End If
-        Dim result As DialogResult = OpenFileDialog1.ShowDialog
-        If result = Windows.Forms.DialogResult.OK Then
+        If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             sFile = OpenFileDialog1.FileName
             parser.SetDataSource(sFile)
             ' Chr turns the typed number into a character code, so the box must hold a code, not

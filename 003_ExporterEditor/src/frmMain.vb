@@ -47,7 +47,6 @@ Partial Public Class frmMain
     Private sXMLPivot As String
     Private sXMLSplit As String
     Private sXMLSqlParams As String
-    Private sCurrentFile As String
     Public dsFileSettings As DataSet = New DataSet
     Public colDataset As Hashtable = New Hashtable
     Dim parser As GenericParserAdapter = New GenericParserAdapter
@@ -100,8 +99,7 @@ Partial Public Class frmMain
         Else
             ' The template is wrapped in a StringReader because ReadXml given a plain string would
             ' treat it as a file path.
-            Dim r As New IO.StringReader(s)
-            tempds.ReadXml(r)
+            tempds.ReadXml(New IO.StringReader(s))
             If tempds.DataSetName = "MainSettings" Then
                 ' For MainSettings, the template's rows are dropped and the table is refilled
                 ' through AddMainSettingsKeys, so the saved file starts from those keys and not

@@ -41,8 +41,7 @@ Public Class frmReorder
     Private Sub ListBox1_DragDrop1(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles ListBox1.DragDrop
 
         ' Get the index of the item the mouse is below.
-        Dim p As Point = ListBox1.PointToClient(New Point(e.X, e.Y))
-        Dim targetIndex As Integer = ListBox1.IndexFromPoint(p)
+        Dim targetIndex As Integer = ListBox1.IndexFromPoint(ListBox1.PointToClient(New Point(e.X, e.Y)))
 
         ' Dropping below the last item gives -1, so the item goes to the end. With 5 items
         ' targetIndex is 4; the removal leaves 4 items, so inserting at 4 appends.

@@ -1,7 +1,5 @@
 Public Class frmSource
 
-    Private strFileTypes As String
-
     Private Sub Cancel_Button_Click(sender As System.Object, e As System.EventArgs) _
       Handles btnCancel.Click
         DialogResult = Windows.Forms.DialogResult.Cancel

@@ -1,5 +1,4 @@
 Public Class frmSourceFinish
-    Private strFileTypes As String
     Private Sub Next_Button_Click(sender As Object, e As EventArgs) Handles btnDone.Click
         Me.Close()
     End Sub
