@@ -226,7 +226,7 @@ Partial Public Class frmMain
                 LoadFile(sXMLChanger, dsChanger, sData)
                 LoadDataGrig(DataGridView1, dsChanger)
             Case Is = "tabJoin"
-                sData = "<?xml version='1.0' encoding='utf-8' ?><" & sXMLJoin & "><" & cmboSettings.SelectedItem.ToString & ">" & Chr(60) & "file>" & Chr(60) & "/file><colsJoin></colsJoin><key></key></" & cmboSettings.SelectedItem.ToString & "></" & sXMLJoin & ">"
+                sData = "<?xml version='1.0' encoding='utf-8' ?><" & sXMLJoin & "><" & cmboSettings.SelectedItem.ToString & "><file></file><colsJoin></colsJoin><key></key></" & cmboSettings.SelectedItem.ToString & "></" & sXMLJoin & ">"
                 LoadFile(sXMLJoin, dsJoin, sData)
                 LoadDataGrig(DataGridView2, dsJoin)
             Case Is = "tabExpression"
@@ -279,12 +279,12 @@ Partial Public Class frmMain
                 LoadSqlTab()
 
             Case Is = "tabUnion"
-                sData = "<?xml version='1.0' encoding='utf-8' ?><" & sXMLUnion & "><" & cmboSettings.SelectedItem.ToString & ">" & Chr(60) & "file>" & Chr(60) & "/file></" & cmboSettings.SelectedItem.ToString & "></" & sXMLUnion & ">"
+                sData = "<?xml version='1.0' encoding='utf-8' ?><" & sXMLUnion & "><" & cmboSettings.SelectedItem.ToString & "><file></file></" & cmboSettings.SelectedItem.ToString & "></" & sXMLUnion & ">"
                 LoadFile(sXMLUnion, dsUnion, sData)
                 LoadDataGrig(dgUnion, dsUnion)
 
             Case Is = "tabPivot"
-                sData = "<?xml version='1.0' encoding='utf-8' ?><" & sXMLPivot & "><" & cmboSettings.SelectedItem.ToString & ">" & Chr(60) & "file>" & Chr(60) & "/file><sql></sql><pivotcolumn></pivotcolumn><pivotvalue></pivotvalue><functions></functions><key></key><map></map></" & cmboSettings.SelectedItem.ToString & "></" & sXMLPivot & ">"
+                sData = "<?xml version='1.0' encoding='utf-8' ?><" & sXMLPivot & "><" & cmboSettings.SelectedItem.ToString & "><file></file><sql></sql><pivotcolumn></pivotcolumn><pivotvalue></pivotvalue><functions></functions><key></key><map></map></" & cmboSettings.SelectedItem.ToString & "></" & sXMLPivot & ">"
                 LoadFile(sXMLPivot, dsPivot, sData)
                 LoadDataGrig(dgPivot, dsPivot)
             Case Is = "tabSplit"
