@@ -5,7 +5,7 @@ Imports System.Xml
 Imports System.Data.OleDb
 Imports IP_GlobalWarnings.GlobalWarnings
 Imports IP_NotesManager.NotesManager
-Imports GP_Common.jcCoreCommon
+Imports GPCommon
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

@@ -1,4 +1,4 @@
-Imports ELMERIA.SAPBO.SDK
+Imports TorneVoCOM
 Imports System
 Imports System.Text
 Imports System.Xml

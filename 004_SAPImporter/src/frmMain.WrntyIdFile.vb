@@ -3,8 +3,8 @@ Imports System.IO
 Imports System.Xml
 Imports System.Data.SqlClient
 Imports System.Web
-Imports GPCOMLib
-Imports SQLCloud.Plugins
+Imports GPCommon
+Imports SQLCloudPlugin
 
 Partial Public Class frmMain
     Inherits Form
