@@ -332,9 +332,6 @@ Partial Public Class frmMain
         'response has to be better
         sFailedReason = Company.GetLastErrorDescription
 
-        Dim iAddressAdded As Boolean = False
-        Dim iShipAddressAdded As Boolean = False
-
         'always add the address
         'status on the address could depend on if the card just got addedd
         If iNewItem Then

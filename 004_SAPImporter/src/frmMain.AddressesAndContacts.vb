@@ -63,7 +63,6 @@ Partial Public Class frmMain
         ' With no mapping for this address type, Update is skipped and 0 is returned.
         If setAdress Then
             iRet = card.Update()
-            Dim sErr As String = Company.GetLastErrorDescription
         End If
 
         Return iRet
@@ -78,8 +77,6 @@ Partial Public Class frmMain
         Dim setAdress As Boolean = UpdateAddressFields(dtMappings, row, card.Addresses, addrType)
         If setAdress Then
             iRet = card.Update()
-            Dim sErr = Company.GetLastErrorDescription
-
         End If
         Return iRet
     End Function

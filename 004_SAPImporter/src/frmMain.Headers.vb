@@ -201,7 +201,6 @@ Partial Public Class frmMain
             ' "changing" reads the kind from the incoming row itself, and defaults to sales order
             ' when the mapping gives nothing.
             Case "changing"
-                Dim doctype As String = ""
                 trnDocSubType = GetSourceValueFromRow(dtHeaders, row, "DocType", "Type", "sales order").ToLower
 
                 ' The row's DocStatus is used only when no status came from the doctype table or
@@ -437,9 +436,6 @@ Partial Public Class frmMain
                         End If
                     Else
                         doc.CardCode = sourceValue
-                        ' strCustID is updated only from a mapped code, not from the PepperiId
-                        ' fallback.
-                        strCustID = sourceValue
 
                     End If
                 Case "CardName"

@@ -55,14 +55,10 @@ Partial Public Class frmMain
             processStatus = statusCodes.Begin
 
             Dim sfile As FileInfo
-            Dim AccountCode As String
             Dim ds As New DataSet
             Dim dsItems As DataSet
             Dim dsHeaders As DataSet
             Dim dsAccounts As DataSet
-            Dim dtItems As DataTable
-            Dim dtHeaders As DataTable
-            Dim dtAccounts As DataTable
 
             If Not RunFromOnline Then  'run from scedueler
 

@@ -14,7 +14,6 @@ Partial Public Class frmMain
     Sub SaveWrntyIdFile(ByVal sKey As String, ByVal sValue As String, fileNameKey As String, defaultPathValue As String)
 
         Dim lrow As Integer
-        Dim srowid As String = ""
         Dim fname As String = GetFilePath(GetSettings(fileNameKey, defaultPathValue))
         Dim srctbl As String = "erptowrnty"
 

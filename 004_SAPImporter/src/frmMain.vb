@@ -22,25 +22,19 @@ Partial Public Class frmMain
 
     Private LogText As String = ""
     Private DebugLogText As String = ""
-    Private icoTray As Icon
-    Dim dsSettings As DataSet
-    Dim dtSettings As DataTable
-    Dim dvSettings As DataView
     Dim doc As Object
     Dim Company As TorneVoCOM.Company
     Private oPrint As PrintOrders.OrderPrinter
-    Private strCustID As String = ""
     Private sFailedReason As String
     Private RunFromOnline As Boolean = False
     Dim CurrentOnlineFile As String = ""
-    Dim trnType, sSubTotal As String
+    Dim trnType As String
     Dim PepperiId As String
     Dim OnlineFullDataSet As DataSet
     Dim OnlineSettingsTbl As DataTable
     Dim directory As System.IO.DirectoryInfo
     Dim isDeadlockException As Boolean = False
     Public Shared Function ResolveAssembly(ByVal sender As Object, ByVal args As ResolveEventArgs) As Assembly
-        Dim strName = args.Name.Split(","c)(0)
         Dim loadedAssembly As Assembly
         Dim requestedName As String = New AssemblyName(args.Name).Name
         If requestedName = "TorneVoCOM" Then
@@ -49,9 +43,6 @@ Partial Public Class frmMain
         End If
         Return loadedAssembly
     End Function
-    Shared Sub New()
-        Dim currentDomain As AppDomain = AppDomain.CurrentDomain
-    End Sub
     Dim ResponseAccountID As String = ""
     Dim webhookObjectType As String = ""
     Dim Base64OriginalFileName As String
