@@ -126,7 +126,7 @@ Partial Public Class frmMain
                             If err <> 0 Then
                                 Dim sErr As String = Company.GetLastErrorDescription
                                 WriteInfoLog("Account update NOT commited Error Code : " + err.ToString + "Error Description: " + sErr + vbCrLf)
-                                SendNotification("Account update NOT commited. file name: " & sfile.FullName & " Error Description: " & sErr, 2, "account update error")
+                                SendNotification("Account update NOT commited. file name: " & sfile.FullName & " Error Description: " & sErr, GPCommon.Loggly.LogLevelType.Error, "account update error")
                             End If
 
                             WriteInfoLog("Finished processing file: " + sfile.FullName + vbCrLf)
@@ -136,7 +136,7 @@ Partial Public Class frmMain
                             WriteInfoLog("Account update NOT commited. Error Message : " + ex.ToString)
                             sFailedReason = ex.ToString
                             HandleFailedFile(ds, sfile.FullName, "Account")
-                            SendNotification("Account update NOT commited. file name: " & sfile.FullName & "  Error Message : " & ex.ToString, 2, "account update error")
+                            SendNotification("Account update NOT commited. file name: " & sfile.FullName & "  Error Message : " & ex.ToString, GPCommon.Loggly.LogLevelType.Error, "account update error")
 
                         End Try
                     Next
@@ -191,7 +191,7 @@ Partial Public Class frmMain
                                 sFailedReason = ex.ToString
                                 HandleFailedFile(ds, sfile.FullName, "Activity")
 
-                                SendNotification("Activity update NOT commited. file name: " & sfile.FullName & "  Error Message : " & ex.ToString, 2, "activity update error")
+                                SendNotification("Activity update NOT commited. file name: " & sfile.FullName & "  Error Message : " & ex.ToString, GPCommon.Loggly.LogLevelType.Error, "activity update error")
                                 ' The rollback may itself fail, for example with no open
                                 ' transaction. That error is logged and swallowed so the loop
                                 ' continues with the next file.
@@ -226,7 +226,7 @@ Partial Public Class frmMain
                                 If err <> 0 Then
                                     Dim sErr As String = Company.GetLastErrorDescription
                                     WriteInfoLog("Contact update NOT commited Error Code : " + err.ToString + "Error Description: " + sErr + vbCrLf)
-                                    SendNotification("Contact update NOT commited. file name: " & sfile.FullName & " Error Description: " & sErr, 2, "Contact update error")
+                                    SendNotification("Contact update NOT commited. file name: " & sfile.FullName & " Error Description: " & sErr, GPCommon.Loggly.LogLevelType.Error, "Contact update error")
                                 End If
 
                                 WriteInfoLog("Finished processing file: " + sfile.FullName + vbCrLf)
@@ -236,7 +236,7 @@ Partial Public Class frmMain
                                 WriteInfoLog("Contact update NOT commited. Error Message : " + ex.ToString)
                                 sFailedReason = ex.ToString
                                 HandleFailedFile(ds, sfile.FullName, "Contact")
-                                SendNotification("Contact update NOT commited. file name: " & sfile.FullName & "  Error Message : " & ex.ToString, 2, "Contact update error")
+                                SendNotification("Contact update NOT commited. file name: " & sfile.FullName & "  Error Message : " & ex.ToString, GPCommon.Loggly.LogLevelType.Error, "Contact update error")
 
                             End Try
                         ElseIf Not sfile.Name.IndexOf("Account_") = 0 Then
@@ -261,7 +261,7 @@ Partial Public Class frmMain
                                         If err <> 0 Then
                                             Dim sErr As String = Company.GetLastErrorDescription
                                             WriteInfoLog("NOT commited Error Code : " + err.ToString + "Error Description: " + sErr + vbCrLf)
-                                            SendNotification("Order update NOT commited. file name: " & sfile.FullName & " Error Description: " & sErr, 2, "account update error")
+                                            SendNotification("Order update NOT commited. file name: " & sfile.FullName & " Error Description: " & sErr, GPCommon.Loggly.LogLevelType.Error, "account update error")
                                         End If
 
                                         WriteInfoLog("Finished processing file: " + sfile.FullName + vbCrLf)
@@ -292,7 +292,7 @@ Partial Public Class frmMain
                                     WriteInfoLog(ex.ToString & vbCrLf)
                                     sFailedReason = ex.ToString
                                     HandleFailedFile(ds, sfile.FullName, "Order")
-                                    SendNotification("Order update NOT commited. file name: " & sfile.FullName & " Error Message : " & ex.ToString, 2, "order update error")
+                                    SendNotification("Order update NOT commited. file name: " & sfile.FullName & " Error Message : " & ex.ToString, GPCommon.Loggly.LogLevelType.Error, "order update error")
                                     Try
                                         WriteInfoLog("Rolling back transaction  ....." & vbCrLf)
                                         Company.EndTransaction(TorneVoCOM.BoWfTransOpt.wf_RollBack)
