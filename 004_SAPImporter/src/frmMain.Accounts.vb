@@ -14,14 +14,14 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Finds the account by code or free text, maps every mapping row onto it, then adds or updates
-    ''' it, then its addresses, then optionally its contacts. Returns the result code stored in k:
+    ''' it, then its addresses, then optionally its contacts. Returns the result code stored in iRet:
     ''' 0 means success, else the first step that failed (or the last failing contact).
     ''' </summary>
     Private Function AddUpdateAccountFromDs _
     (ByVal card As TorneVoCOM.BusinessPartners,
      ByVal dsFile As DataSet,
      ByVal dsMappings As DataSet) As Integer
-        Dim k As Integer
+        Dim iRet As Integer
         Dim iNewItem As Boolean = False
         Dim sCardCode As String = ""
 
@@ -299,7 +299,7 @@ Partial Public Class frmMain
         ' RecordCount here still comes from the existence query.
         If rsBpCheck.RecordCount = 0 Then
             'aka add 
-            k = card.Add
+            iRet = card.Add
 
             'added 20090304
             If sCardCode = "" Then
@@ -322,7 +322,7 @@ Partial Public Class frmMain
 
         Else
             'aka update
-            k = card.Update
+            iRet = card.Update
             'response has to be better
             ResponseAccountID = sExternAcntID
 
@@ -338,24 +338,24 @@ Partial Public Class frmMain
             ' Reloads the saved card so the addresses attach to the stored record; when sCardCode
             ' is empty there is no key to load.
             card.GetByKey(sCardCode)
-            ' Each step runs only while the ones before it succeeded, so k keeps the first failure.
-            If k = 0 Then k = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
-            If k = 0 Then k = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
+            ' Each step runs only while the ones before it succeeded, so iRet keeps the first failure.
+            If iRet = 0 Then iRet = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
+            If iRet = 0 Then iRet = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
 
         Else
             ' An existing card with no addresses gets new ones; otherwise both address types are
             ' updated in place.
             If card.Addresses.Count = 0 Then
-                If k = 0 Then k = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
-                If k = 0 Then k = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
+                If iRet = 0 Then iRet = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
+                If iRet = 0 Then iRet = AddNewAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
             Else
-                ' As above, a failed Update or ship-to step is kept in k.
-                If k = 0 Then k = UpdateCardAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
-                If k = 0 Then k = UpdateCardAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
+                ' As above, a failed Update or ship-to step is kept in iRet.
+                If iRet = 0 Then iRet = UpdateCardAddress(card, tblMapping, lRowFile, BoAddressType.bo_ShipTo)
+                If iRet = 0 Then iRet = UpdateCardAddress(card, tblMapping, lRowFile, BoAddressType.bo_BillTo)
             End If
         End If
         ' A failed address step leaves its reason where Add or Update left none.
-        If k <> 0 And sFailedReason = "" Then sFailedReason = Company.GetLastErrorDescription
+        If iRet <> 0 And sFailedReason = "" Then sFailedReason = Company.GetLastErrorDescription
 
         ' Contacts are processed only when the file carries contact IDs and the setting is exactly
         ' "1".
@@ -379,9 +379,9 @@ Partial Public Class frmMain
                     If Not CR("Contact_WrntyID").ToString = "" Then
                         Dim cRes As Integer = AddUpdateContactsFromDs(card, CR)
                         If Not cRes = 0 Then
-                            ' A failing contact replaces both k and sFailedReason, so after
+                            ' A failing contact replaces both iRet and sFailedReason, so after
                             ' several failures the last one is reported.
-                            k = cRes
+                            iRet = cRes
                             sFailedReason = Company.GetLastErrorDescription
                         End If
                     End If
@@ -393,7 +393,7 @@ Partial Public Class frmMain
 
         End If
 
-        Return k
+        Return iRet
 
     End Function
 

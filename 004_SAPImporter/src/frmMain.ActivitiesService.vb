@@ -102,8 +102,8 @@ Partial Public Class frmMain
             'Assigning Source Data if any
             Dim SourceExp As String = oRow("source").ToString.Trim
             Dim targetValue As String = getExpressionValue(SourceExp, dr)
-            Dim value As String = oRow("target").ToString.Trim
-            Select Case value
+            Dim target As String = oRow("target").ToString.Trim
+            Select Case target
                 Case "Activity"
                     ' Any value not listed, including an empty one, becomes cn_Other.
                     Select Case LCase(targetValue)
@@ -247,8 +247,8 @@ Partial Public Class frmMain
                 ' on the activity, and empty values are skipped.
                 Case Else
                     If targetValue <> "" Then
-                        WriteDebugLog("updating UDF , name : " + value + "  value: " + targetValue)
-                        oActivity.UserFields.Item(value).Value = targetValue 'to store the extra attributes that are not part of the default fields in the system.
+                        WriteDebugLog("updating UDF , name : " + target + "  value: " + targetValue)
+                        oActivity.UserFields.Item(target).Value = targetValue 'to store the extra attributes that are not part of the default fields in the system.
                     End If
             End Select
         Next

@@ -197,16 +197,16 @@ Partial Public Class frmMain
         ds.ReadXml(docFile.FullName)
         Dim dt As DataTable = ds.Tables(0)
         ' Only the first XML row is processed; further rows are ignored.
-        Dim oSkeletonRow As DataRow = dt.Rows(0)
-        Dim itemCodeSource As String
+        Dim oContactRow As DataRow = dt.Rows(0)
+        Dim cardCodeColumn As String
         If dt.Columns.Contains("AccountExternalID") Then
-            itemCodeSource = "AccountExternalID"
+            cardCodeColumn = "AccountExternalID"
         Else
             Throw New Exception("column AccountExternalID does not exist in XML")
         End If
         Dim sCardCode As String
 
-        sCardCode = dt.Rows(0)(itemCodeSource).ToString
+        sCardCode = dt.Rows(0)(cardCodeColumn).ToString
         Dim oRecordSet As TorneVoCOM.Recordset = Company.GetBusinessObject(TorneVoCOM.BoObjectTypes.BoRecordset)
 
         sSQL = ""
@@ -228,7 +228,7 @@ Partial Public Class frmMain
             Throw New Exception("could not find account code in SAP. code: " & sCardCode)
         End If
 
-        iRet = AddUpdateContactsFromDs(card, oSkeletonRow)
+        iRet = AddUpdateContactsFromDs(card, oContactRow)
 
         If iRet <> 0 Then
             ' The error text is read right after the failing Update, before file handling runs.
@@ -300,18 +300,18 @@ Partial Public Class frmMain
 
             RecordSet = Company.GetBusinessObject(TorneVoCOM.BoObjectTypes.BoRecordset)
 
-            Dim quA_sql As String = ""
+            Dim sSQL As String = ""
             ' CLng throws on a non-numeric contact code, so only a number reaches the SQL.
-            quA_sql = "Select CntctCode FROM OCPR WHERE CardCode=N'" & sCardCode.Replace("'", "''") & "' AND CntctCode=" & CLng(sCntctCode) & " ORDER BY CntctCode ASC"
+            sSQL = "Select CntctCode FROM OCPR WHERE CardCode=N'" & sCardCode.Replace("'", "''") & "' AND CntctCode=" & CLng(sCntctCode) & " ORDER BY CntctCode ASC"
 
             If Company.DbServerType = TorneVoCOM.BoDataServerTypes.dst_HANADB Then
-                quA_sql = "SELECT OCPR.""CntctCode"" FROM OCPR WHERE CAST(OCPR.""CardCode"" AS NVARCHAR) = '" & sCardCode.Replace("'", "''") & "' AND OCPR.""CntctCode"" = " & CLng(sCntctCode)
+                sSQL = "SELECT OCPR.""CntctCode"" FROM OCPR WHERE CAST(OCPR.""CardCode"" AS NVARCHAR) = '" & sCardCode.Replace("'", "''") & "' AND OCPR.""CntctCode"" = " & CLng(sCntctCode)
 
             End If
-            WriteDebugLog("running SQL statement :  " & quA_sql)
+            WriteDebugLog("running SQL statement :  " & sSQL)
 
-            RecordSet.DoQuery(quA_sql)
-            WriteDebugLog(quA_sql)
+            RecordSet.DoQuery(sSQL)
+            WriteDebugLog(sSQL)
 
             If RecordSet.RecordCount = 0 Then
                 bInsert = True
@@ -400,10 +400,10 @@ Partial Public Class frmMain
     End Function
 
     Private Function GetExistingTrnIfExist(ByVal WrntyID As String) As String
-        Dim sSQL As String
+        Dim sErpId As String
         Try
 
-            sSQL = ""
+            sErpId = ""
 
             Dim sTrnWarrantyFile As String
             ' The default "\trn_wrntyid.xml" resolves under the application folder through
@@ -419,10 +419,10 @@ Partial Public Class frmMain
             Dim dv As New DataView(dt, "", "wrntyid", DataViewRowState.CurrentRows)
             Dim rowIndex As Integer = dv.Find(WrntyID)
             If rowIndex > -1 Then
-                sSQL = dv.Item(rowIndex)("erpid")
+                sErpId = dv.Item(rowIndex)("erpid")
             Else
             End If
-            Return sSQL
+            Return sErpId
         Catch ex As Exception
             WriteErrorLog(ex.ToString)
         End Try

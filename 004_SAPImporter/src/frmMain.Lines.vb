@@ -9,15 +9,15 @@ Partial Public Class frmMain
     ''' source expression, which is resolved against the row, and a target line property. Empty
     ''' values are skipped, so the property keeps whatever it already holds.
     ''' </summary>
-    Private Sub InsertRows(ByVal row As DataRow, ByVal dsHeaders As DataSet)
-        Dim dataRowsMapCollection As DataRowCollection = dsHeaders.Tables(0).Rows
-        Dim foundLines As Boolean = False
+    Private Sub InsertRows(ByVal row As DataRow, ByVal dsItems As DataSet)
+        Dim dataRowsMapCollection As DataRowCollection = dsItems.Tables(0).Rows
+        Dim foundBatch As Boolean = False
         ' When run online, the line mapping is read from the table named lines_map_table.
         ' Otherwise it comes from the first table of the set.
         If RunFromOnline = False Then
-            dataRowsMapCollection = dsHeaders.Tables(0).Rows
+            dataRowsMapCollection = dsItems.Tables(0).Rows
         Else
-            dataRowsMapCollection = dsHeaders.Tables("lines_map_table").Rows
+            dataRowsMapCollection = dsItems.Tables("lines_map_table").Rows
         End If
 
         For Each rn As DataRow In dataRowsMapCollection
@@ -150,10 +150,10 @@ Partial Public Class frmMain
 
                 Case "BatchNumber"
                     If val <> "" Then
-                        ' This is the only place that sets foundLines, which decides whether the
+                        ' This is the only place that sets foundBatch, which decides whether the
                         ' batch row is added below.
                         doc.Lines.BatchNumbers.BatchNumber = val
-                        foundLines = True
+                        foundBatch = True
                     End If
                 Case "BatchLocation"
                     If val <> "" Then
@@ -270,7 +270,7 @@ Partial Public Class frmMain
 
         ' The batch row is committed only when a non-empty BatchNumber was mapped. BatchLocation
         ' or BatchQuantity on their own set fields but are never added.
-        If foundLines = True Then
+        If foundBatch = True Then
             doc.Lines.BatchNumbers.Add()
         End If
         ' Add must come after every field, the warehouse override and the batch. Once Add is

@@ -50,17 +50,17 @@ Partial Public Class frmMain
 
         Else
 
-            Dim dt2 As DataTable
-            dt2 = New DataTable(srctbl)
-            dt2.Columns.Add("erpid")
-            dt2.Columns.Add("wrntyid")
+            Dim dt As DataTable
+            dt = New DataTable(srctbl)
+            dt.Columns.Add("erpid")
+            dt.Columns.Add("wrntyid")
             Dim nrow As DataRow
-            nrow = dt2.NewRow()
+            nrow = dt.NewRow()
             nrow("erpid") = sKey
             nrow("wrntyid") = sValue
 
-            dt2.Rows.Add(nrow)
-            dsList.Tables.Add(dt2)
+            dt.Rows.Add(nrow)
+            dsList.Tables.Add(dt)
             dsList.WriteXml(fname, XmlWriteMode.WriteSchema)
 
         End If
