@@ -57,7 +57,7 @@ Partial Public Class frmMain
                 Dim found As Boolean = False
                 For i As Integer = 0 To ItemMaster.PriceList.Count - 1
                     ItemMaster.PriceList.SetCurrentLine(i)
-                    If CType(ItemMaster.PriceList.PriceList.ToString, Double) = pricelist Then
+                    If ItemMaster.PriceList.PriceList = pricelist Then
                         ItemMaster.PriceList.Price = price
                         ItemMaster.PriceList.Currency = currency
                         found = True
